@@ -1,0 +1,45 @@
+' Test helper: runs code that may show message boxes or modal dialogs, and answers them.
+' Mono's MessageBox is a Form in Application.OpenForms: a timer on the UI thread closes it.
+Public Module Ui
+
+    ''' <summary>Texts of the message boxes closed by the last Run (caption, then message).</summary>
+    Public ReadOnly Messages As New List(Of String)
+
+    ''' <summary>Runs action; every message box it shows is recorded and closed with answer.
+    ''' onDialog, when given, is called with any other modal form that opens (to fill and close it).</summary>
+    Public Sub Run(action As Action, Optional answer As DialogResult = DialogResult.OK,
+                   Optional onDialog As Action(Of Form) = Nothing)
+        Messages.Clear()
+        Dim seen As New HashSet(Of Form)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If Not f.Visible OrElse seen.Contains(f) Then Continue For
+                    If f.GetType().Name.Contains("MessageBox") Then
+                        seen.Add(f)
+                        Messages.Add(f.Text & ": " & MessageText(f))
+                        f.DialogResult = answer
+                        f.Close()
+                    ElseIf f.Modal AndAlso onDialog IsNot Nothing Then
+                        seen.Add(f)
+                        onDialog(f)
+                    End If
+                Next
+            End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Function MessageText(f As Form) As String
+        Dim fi = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If fi IsNot Nothing Then Return CStr(fi.GetValue(f))
+        Return String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+    End Function
+
+End Module
