@@ -23,7 +23,7 @@ Public Module Ui
                         f.Close()
                     ElseIf f.Modal AndAlso onDialog IsNot Nothing Then
                         seen.Add(f)
-                        onDialog(f)
+                        f.BeginInvoke(onDialog, f)  ' after the tick, so message boxes it raises are closed too
                     End If
                 Next
             End Sub

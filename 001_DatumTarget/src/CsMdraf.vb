@@ -7,7 +7,7 @@ Public Class CsMdraf
     Private InsertFile As String
     Private F_Wari As Boolean
     Private Const PI As Double = 3.14159265358973
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
     Private Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Integer) As Integer
     Private Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
     'Mdrafアプリケーションへのアクセス
@@ -54,7 +54,7 @@ Public Class CsMdraf
                 Ret = False
             Else
                 RegKey.Close()
-                sAppPath = sAppPath & "\MDrafSpr64.Exe"
+                sAppPath = sAppPath & "\MDrafSpr64.exe"
                 '存在チェック
                 If System.IO.File.Exists(sAppPath) = False Then
                     Ret = False
@@ -125,7 +125,7 @@ Public Class CsMdraf
         '-- オリジン設定関数（戻り値 True でキャンセル） デフォルト処理
         AppObj.ActiveDocument.OpToDefault()
         '-- オブジェクト解放
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         ' Always returns False, whatever OpToDefault did.
         Ret = False
         Return Ret
@@ -151,7 +151,7 @@ Public Class CsMdraf
         DbObj = Nothing
         ' Each public method fetches its own application reference and releases it before
         ' returning. No reference is kept between calls.
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         AppObj = Nothing
         Return True
     End Function
@@ -207,7 +207,7 @@ Public Class CsMdraf
 
         '-- オブジェクト解放
         PropObj = Nothing
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         AppObj = Nothing
         Return True
     End Function
@@ -217,7 +217,7 @@ Public Class CsMdraf
         AppObj = GetAppObj()
         Open = CBool(AppObj.OpenFile(F_Name))
         '-- オブジェクト解放
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         AppObj = Nothing
     End Function
 
@@ -233,7 +233,7 @@ Public Class CsMdraf
             Ret = .SetEnvPscale(dScale)
         End With
         '-- オブジェクト解放
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         AppObj = Nothing
         ' Only a negative result counts as failure. Zero is success.
         If Ret < 0 Then
@@ -250,7 +250,7 @@ Public Class CsMdraf
         AppObj = GetAppObj()
         Ret = AppObj.ActiveDocument.DB.GetEnvPscale
         '-- オブジェクト解放
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         Return Ret
     End Function
     Public Sub MdrafSetStber(ByVal Msg1 As String, ByVal Msg2 As String, _
@@ -260,7 +260,7 @@ Public Class CsMdraf
         AppObj.SetPrompt(Msg1)      ' プロンプト表示（文字が1（2）バイト以内）
         AppObj.SetStatLine(Msg2)    ' ステータスライン表示
         AppObj.SetCmdName(msg3, Msg4)  'パレットボタンに表示される名前
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         AppObj = Nothing
     End Sub
     Public Sub MDrafRectReDraw(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double)
@@ -275,7 +275,7 @@ Public Class CsMdraf
             .RedrawRect(xy1, xy2)
         End With
         '-- オブジェクト解放
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
         AppObj = Nothing
     End Sub
 

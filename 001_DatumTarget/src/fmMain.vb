@@ -282,7 +282,7 @@ Partial Public Class fmMain
     '  □output
     '   entp:計算先の値が入る変数
     '------------------------------------------------------------------------------
-    Public Sub CalcPolor(ByVal cp As Vector, ByVal ang As Double, ByVal LenG As Double, ByVal entp As Vector)
+    Public Sub CalcPolor(ByVal cp As Vector, ByVal ang As Double, ByVal LenG As Double, ByRef entp As Vector)
         ' Computes the point LenG away from cp in direction ang (radians, 0 to 2π). Abs with an
         ' explicit sign per quadrant sets the direction. For example, cp (0,0), 30°, LenG 2 gives
         ' (1.732, 1.0).
@@ -543,6 +543,12 @@ Partial Public Class fmMain
         '
         ' 数値
         strMsize = MakrSize.Text
+        '色設定の設定ファイルを確認
+        If System.IO.File.Exists(G_U_FILE2) = True Then
+            G_COLOR_INI = G_U_FILE2
+        Else
+            G_COLOR_INI = G_U_FILE1
+        End If
         ' ラインカラー
         CmbLineColor.DropDownStyle = ComboBoxStyle.DropDownList
         CmbLineColor.DrawMode = DrawMode.OwnerDrawFixed

@@ -221,9 +221,10 @@ Public Class fmSetup
         '******************************************************************
 
         If CInt(strOneRow(0)) <> 0 Then
-            optType1.Checked = True
-        Else
             optType0.Checked = True
+        Else
+            optType1.Checked = True
+            optType1.Select()   ' Mono checks the first radio button when it gets the focus
         End If
 
         txtnFNum.Text = strOneRow(1) : strNFnum = strOneRow(1)
@@ -248,4 +249,25 @@ Public Class fmSetup
         txtHed.Text = strOneRow(8)
         txtFot.Text = strOneRow(9)
     End Sub
+
+    ''' <summary>
+    ''' 連続値の今回の文字列を返し、strArray の初期値を次の値に進める（作図側で使用）。
+    ''' 数字：初期値をゼロ付桁数で埋め、全角指定で全角に。文字：初期値の末尾文字を増分だけ進める。
+    ''' 文字付の時は接頭語・接尾語を付ける。
+    ''' </summary>
+    Friend Shared Function SeqText(ByRef strArray As String) As String
+        Dim f() As String = strArray.Split(","c)
+        Dim s As String
+        If CInt(f(0)) <> 0 Then
+            s = CLng(f(1)).ToString().PadLeft(CInt(f(3)), "0"c)
+            If CInt(f(4)) <> 0 Then s = New String(s.Select(Function(c) ChrW(AscW(c) + &HFEE0)).ToArray())
+            f(1) = CStr(CLng(f(1)) + CLng(f(2)))
+        Else
+            s = f(5)
+            f(5) = s.Substring(0, s.Length - 1) & ChrW(AscW(s(s.Length - 1)) + CInt(f(6)))
+        End If
+        If CInt(f(7)) <> 0 Then s = f(8) & s & f(9)
+        strArray = String.Join(",", f)
+        Return s
+    End Function
 End Class

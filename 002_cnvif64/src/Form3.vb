@@ -25,9 +25,9 @@ Friend Class Form3
                 Exit Sub
 
             Else
-                ' The existence check uses the typed name plus dstLayName, because that combined
-                ' name is the one that would collide.
-                tempDstFile = newFileName.Text & dstLayName
+                ' The existence check uses the output folder, the typed name and dstLayName, because
+                ' that combined name is the one that would collide.
+                tempDstFile = dstPath & newFileName.Text & dstLayName
                 If System.IO.File.Exists(tempDstFile) Then
                     errMsg = tempDstFile & " は存在します。" & vbNewLine & "変換先ファイル名を変更して下さい。"
                     msgRet = MsgBox(errMsg, 48 + 0, "M-Draf データコンバータ")

@@ -128,7 +128,7 @@ Module Module1
             RetExt = Ext3str
         ElseIf Ext3str = "sfc" Or Ext3str = "p21" Then
             RetExt = "mdg"
-        ElseIf Ext3str = "dp" Then
+        ElseIf Ext3str = "dp2" Then
             RetExt = "mdg"
         ElseIf Ext3str = "sp2" Then
             RetExt = "syd"
@@ -253,7 +253,7 @@ Module Module1
 	Public dxfParamFile As String
 	Public dxfParamPath As String
 	Declare Sub DlgOldvState Lib "MDrafCv64" (ByVal hwnd As Integer, ByVal bSymb As Boolean)
-	Public Declare Sub DlgDxfParam Lib "MDrafCv64" (ByVal hwnd As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal prmPath As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal prmFile As String, ByVal bLoad As Boolean)
+	Public Declare Sub DlgDxfParam Lib "MDrafCv64" (ByVal hwnd As Integer, ByVal prmPath As String, ByVal prmFile As String, ByVal bLoad As Boolean)
 	Public Declare Function CheckResource Lib "MDrafCv64" () As Boolean
 	Public Declare Sub ClearOvLog Lib "MDrafCv64" ()
 	Public Declare Sub SetDXFParam Lib "MDrafCv64" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal cDXFParamPath As String)
@@ -264,7 +264,7 @@ Module Module1
 
     Public Declare Function GetVersion Lib "kernel32" () As Integer
 	
-	Public Declare Function FindWindowA Lib "user32"  (ByVal cnm As String, ByVal cap As String) As Integer
+	Public Declare Function FindWindowA Lib "user32"  (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cnm As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cap As String) As Integer
 
     Public Declare Function CvDataMix Lib "MDrafCv64" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal InputPath As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal OutputPath As String, ByVal mode As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal LogPath As String) As Integer
     Public Declare Function GetDxfPrmPaper Lib "MDrafCv64" () As Boolean

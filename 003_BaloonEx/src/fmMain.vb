@@ -190,7 +190,7 @@ Public Class fmMain
         ' Both bounds are inclusive, so 0.000001 and 100000 are accepted while zero and negatives
         ' are rejected.
         If CDbl(BSize.Text) > 100000 Or CDbl(BSize.Text) < 0.000001 Then
-            xret = MsgBox("入力範囲は1.0E-3≦サイズ≦100000です。", MsgBoxStyle.Critical, "多角形バルーン")
+            xret = MsgBox("入力範囲は1.0E-6≦サイズ≦100000です。", MsgBoxStyle.Critical, "多角形バルーン")
             BSize.Text = Msize
             Exit Sub
         Else
@@ -387,6 +387,13 @@ Public Class fmMain
         G_DEF_COLOR_Line = retStr.Substring(0, cRet)
         cRet = GetPrivateProfileString("Baloon", "TColor", "1", retStr, 255, GetAppFile("DrawEx.ini"))
         G_DEF_COLOR_Moji = retStr.Substring(0, cRet)
+
+        '色設定の設定ファイルを確認
+        If System.IO.File.Exists(G_U_FILE2) = True Then
+            G_COLOR_INI = G_U_FILE2
+        Else
+            G_COLOR_INI = G_U_FILE1
+        End If
 
         'CmbLineColor
         CmbLineColor.DropDownStyle = ComboBoxStyle.DropDownList

@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Module MdGlobal
 
-    Public Declare Function FindWindowA Lib "user32" (ByVal cnm As String, ByVal cap As String) As Integer
+    Public Declare Function FindWindowA Lib "user32" (ByVal cnm As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cap As String) As Integer
     ''' <summary>
     ''' Every registry path, folder name and title below is built from this value, so changing it
     ''' points the whole tool at another release.

@@ -111,7 +111,7 @@ Public Class frmExport
         strKey = "Software\Sybelix\Spirit\" & gVersion & "\MDrafSpr\Workspace"
         sKey = Registry.CurrentUser.OpenSubKey(strKey, False)
 
-        Dim v_num As Integer = sKey.GetSubKeyNames().Length
+        Dim v_num As Integer = If(sKey Is Nothing, 0, sKey.GetSubKeyNames().Length)
         Dim v_int As Byte() = BitConverter.GetBytes(v_num)
 
         ' Workspace backup layout: an Int32 subkey count, then per subkey an Int32 byte length and
@@ -133,7 +133,7 @@ Public Class frmExport
 
         Dim t_dword As Integer
 
-        For Each s_key In sKey.GetSubKeyNames()
+        For Each s_key In If(sKey Is Nothing, New String() {}, sKey.GetSubKeyNames())
             v_bytes = System.Text.Encoding.Unicode.GetBytes(s_key)
             ' The length is in bytes, not characters: a 5-character name is written as length 10.
             v_length = BitConverter.GetBytes(v_bytes.Length)
@@ -189,7 +189,7 @@ Public Class frmExport
         Next s_key
 
         fs.Close()
-        sKey.Close()
+        If sKey IsNot Nothing Then sKey.Close()
 
         End
     End Sub

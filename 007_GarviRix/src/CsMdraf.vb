@@ -9,7 +9,7 @@ Public Class CsMdraf
     Dim MDRAFCLASS2 As String
     Const PI As Double = 3.14159265358973
 
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
     Private Declare Function SetForegroundWindow Lib "user32" Alias "SetForegroundWindow" (ByVal hwnd As Integer) As Integer
     Private Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
 
@@ -188,7 +188,7 @@ Public Class CsMdraf
             Doc = App.ActiveDocument
         End If
         Doc.WorkDB.picBmp(lpszInFile, lpszOutFile)
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(App)
+        If Marshal.IsComObject(App) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(App)
         App = Nothing
         ' True only means no exception was raised. The result of picBmp is not used.
         Return True
@@ -200,7 +200,7 @@ Public Class CsMdraf
         App = GetAppObj()
         ' The result of OpenFile is converted to Boolean through late binding.
         Open = App.OpenFile(F_Name)
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(App)
+        If Marshal.IsComObject(App) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(App)
         App = Nothing
     End Function
 
@@ -226,8 +226,35 @@ Public Class CsMdraf
         'オブジェクトの取得
         App = GetAppObj()
         Check_Mdraf = App.cmdEnable
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(App)
+        If Marshal.IsComObject(App) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(App)
         App = Nothing
+    End Function
+
+    ''' <summary>
+    ''' 矢視記号の作図: the first pick is the arrow tip, the second the end it comes from. The
+    ''' letters sit beyond that end. A cancelled pick draws nothing and gives False.
+    ''' </summary>
+    Public Function SET_YASHI(ByVal sKigou As String) As Boolean
+        Const HEAD As Double = 3.0#     '矢の長さ・文字の離れ
+        Dim App As Object = GetAppObj()
+        Dim Doc As Object = App.ActiveDocument
+        Dim DB As Object = Doc.DB
+        Dim p1(1), p2(1), tp(1) As Double
+
+        App.SetPrompt("矢の先端を指示してください")
+        If Not DB.GetPoint(p1) Then Return False
+        App.SetPrompt("矢の根元を指示してください")
+        If Not DB.GetPoint(p2) Then Return False
+        Dim ang As Double = Math.Atan2(p2(1) - p1(1), p2(0) - p1(0))
+        DB.putLine(p1(0), p1(1), p2(0), p2(1))
+        DB.putLine(p1(0), p1(1), p1(0) + HEAD * Math.Cos(ang + PI / 6), p1(1) + HEAD * Math.Sin(ang + PI / 6))
+        DB.putLine(p1(0), p1(1), p1(0) + HEAD * Math.Cos(ang - PI / 6), p1(1) + HEAD * Math.Sin(ang - PI / 6))
+        tp(0) = p2(0) + HEAD * Math.Cos(ang)
+        tp(1) = p2(1) + HEAD * Math.Sin(ang)
+        DB.SetDefJust(5)
+        DB.putText(tp, sKigou)
+        Doc.ReDrawAll()
+        Return True
     End Function
 
     Private Function ChkObj(ByVal eIndex As Integer) As Boolean

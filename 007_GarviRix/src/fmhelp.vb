@@ -13,10 +13,10 @@ Public Class fmhelp
         Dim Bottom As Integer
     End Structure
 
-    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindow" (ByVal strClassName As String, ByVal strWindowName As String) As Integer
+    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal strClassName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal strWindowName As String) As Integer
     Private Declare Function IsIconic Lib "user32.dll" Alias "IsIconic" (ByVal hwnd As Integer) As Integer
     Private Declare Function ShowWindowAsync Lib "user32.dll" (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
-    Public Declare Function FindWindowEx Lib "user32.dll" Alias "FindWindowEx" (ByVal hwndParent As Integer, ByVal hwndChildAfter As Integer, ByVal lpszClass As String, ByVal lpszWindow As String) As Integer
+    Public Declare Function FindWindowEx Lib "user32.dll" Alias "FindWindowExA" (ByVal hwndParent As Integer, ByVal hwndChildAfter As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal lpszClass As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpszWindow As String) As Integer
     Public Declare Function GetWindowRect Lib "user32.dll" (ByVal hwnd As Int32, ByRef lpRect As Rect) As Int32
 
     Private mousePoint As Point

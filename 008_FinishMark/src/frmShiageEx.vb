@@ -611,7 +611,7 @@ GET_FILL_COLOR_NPR:
     ''' <summary>
     ''' ANG is in radians; for example, L 20 at angle 0 gives outPX = PX + 20.
     ''' </summary>
-    Public Function POLOR(ByVal PX As Double, ByVal PY As Double, ByVal L As Double, ByVal ANG As Double, ByRef outPX As Double, ByVal outPY As Double) As Boolean
+    Public Function POLOR(ByVal PX As Double, ByVal PY As Double, ByVal L As Double, ByVal ANG As Double, ByRef outPX As Double, ByRef outPY As Double) As Boolean
         Try
             outPX = PX + L * Math.Cos(ANG)
             outPY = PY + L * Math.Sin(ANG)
@@ -1063,7 +1063,7 @@ L0:
         CmbKezuri.Text = ""
         CmbKakou.Text = ""
 
-        fname = GetAppFile("DrawEx.ini")
+        fname = GetAppFile("DrawEx.INI")
         ' Any Type other than 0, 1 or 2 selects the triangle symbol. Setting Checked fires the
         ' handlers, which redraw the preview.
         buf = GetINIString("Siage", "Type", fname, "0")
@@ -1130,12 +1130,7 @@ L0:
             FileOpen(1, datName, OpenMode.Output)
             FileClose(1)
         Else
-            FileOpen(1, datName, OpenMode.Input)
-            Do Until EOF(1)
-                outp = LineInput(1)
-                CmbKezuri.Items.Add(outp)
-            Loop
-            FileClose(1)
+            CmbKezuri.Items.AddRange(System.IO.File.ReadAllLines(datName, System.Text.Encoding.GetEncoding(932)))
         End If
         datName = GetAppFile("SiageEx2.DAT")
         CmbKakou.Items.Clear()
@@ -1145,12 +1140,7 @@ L0:
             FileOpen(1, datName, OpenMode.Output)
             FileClose(1)
         Else
-            FileOpen(1, datName, OpenMode.Input)
-            Do Until EOF(1)
-                outp = LineInput(1)
-                CmbKakou.Items.Add(outp)
-            Loop
-            FileClose(1)
+            CmbKakou.Items.AddRange(System.IO.File.ReadAllLines(datName, System.Text.Encoding.GetEncoding(932)))
         End If
         datName = GetAppFile("SiageEx3.DAT")
         CmbPrm1.Items.Clear()
@@ -1162,12 +1152,7 @@ L0:
             FileOpen(chk, datName, OpenMode.Output)
             FileClose(1)
         Else
-            FileOpen(chk, datName, OpenMode.Input)
-            Do Until EOF(1)
-                outp = LineInput(chk)
-                CmbPrm1.Items.Add(outp)
-            Loop
-            FileClose(chk)
+            CmbPrm1.Items.AddRange(System.IO.File.ReadAllLines(datName, System.Text.Encoding.GetEncoding(932)))
         End If
         datName = GetAppFile("SiageEx4.DAT")
         CmbPrm2.Items.Clear()
@@ -1179,12 +1164,7 @@ L0:
             FileOpen(chk, datName, OpenMode.Output)
             FileClose(1)
         Else
-            FileOpen(chk, datName, OpenMode.Input)
-            Do Until EOF(1)
-                outp = LineInput(chk)
-                CmbPrm2.Items.Add(outp)
-            Loop
-            FileClose(chk)
+            CmbPrm2.Items.AddRange(System.IO.File.ReadAllLines(datName, System.Text.Encoding.GetEncoding(932)))
         End If
         datName = GetAppFile("SiageEx5.DAT")
         CmbJyokyo.Items.Clear()
@@ -1196,12 +1176,7 @@ L0:
             FileOpen(chk, datName, OpenMode.Output)
             FileClose(1)
         Else
-            FileOpen(chk, datName, OpenMode.Input)
-            Do Until EOF(1)
-                outp = LineInput(chk)
-                CmbJyokyo.Items.Add(outp)
-            Loop
-            FileClose(chk)
+            CmbJyokyo.Items.AddRange(System.IO.File.ReadAllLines(datName, System.Text.Encoding.GetEncoding(932)))
         End If
 
 

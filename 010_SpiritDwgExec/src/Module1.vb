@@ -57,6 +57,8 @@ Friend Module Module1
         Dim lngret As Integer
         dwret = 0
         Command_Spirit = VB.Command()
+        ' With no file given, the folder window opens every drawing of a chosen folder instead.
+        If Command_Spirit = "" Then Application.Run(New Form1()) : Exit Sub
         Dim Spirit As Object = Nothing
 
         Dim ary() As System.Diagnostics.Process

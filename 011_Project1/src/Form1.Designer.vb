@@ -125,9 +125,9 @@ Partial Class Form1
 		'
 		Me.AutoScaleBaseSize = New System.Drawing.Size(11, 24)
 		Me.BackColor = System.Drawing.SystemColors.Control
-		Me.ClientSize = New System.Drawing.Size(620, 471)
-		Me.Controls.Add(Me.AxImageKit1)
+		Me.ClientSize = New System.Drawing.Size(1362, 908)
 		Me.Controls.Add(Me.ImageKit1)
+		Me.Controls.Add(Me.AxImageKit1)
 		Me.Controls.Add(Me.Button4)
 		Me.Controls.Add(Me.TX1)
 		Me.Controls.Add(Me.Button3)

@@ -80,7 +80,7 @@ Partial Friend Class WeldingSymbol
 		Else
 			' Every character must be in the list below, so an empty string returns True.
 			For	Each s In str
-                If "1234567890abcdefghijklmnopqrstuvwxyzABCDEFGHJIJKLMNOPQRSTUVWXYZ" & "!""""#$%&'()=-~^|\\`@{[}]*:+;_?/>.<,".IndexOf(s) < 0 Then
+                If ("1234567890abcdefghijklmnopqrstuvwxyzABCDEFGHJIJKLMNOPQRSTUVWXYZ" & "!""""#$%&'()=-~^|\\`@{[}]*:+;_?/>.<,").IndexOf(s) < 0 Then
                     Return False
                 End If
             Next s

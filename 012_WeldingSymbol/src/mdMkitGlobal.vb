@@ -118,7 +118,17 @@ End Sub
 Public Function getStrLength(ByVal str As String, _
                              ByVal gTextW As Double, _
                              ByVal gTextHi As Double) As Double
-
+    ' 1 バイト文字（CP932）は幅の半分＋字間、それ以外は幅＋字間を足し、用紙尺度で割る
+    Dim pScale As Double = 1 / DbObj.GetEnvPscale()
+    Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
+    getStrLength = 0
+    For i As Integer = 1 To str.Length
+        If enc.GetByteCount(Mid(str, i, 1)) = 1 Then
+            getStrLength = getStrLength + (gTextW / 2 + gTextHi) * pScale
+        Else
+            getStrLength = getStrLength + (gTextW + gTextHi) * pScale
+        End If
+    Next i
 End Function
 
     '***********************************************************

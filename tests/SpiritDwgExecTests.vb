@@ -1,0 +1,104 @@
+' 010_SpiritDwgExec: hands a drawing to the host, or opens every drawing of a folder (Form1).
+' Main ends with End, so its jobs run the part's exe as a child process and read the host's call log.
+Imports System.Reflection
+
+Public Class SpiritDwgExecTests
+    Private Shared ReadOnly OutDir As String = Path.Combine(Path.GetDirectoryName(GetType(SpiritDwgExecTests).Assembly.Location), "..", "SpiritDwgExec")
+    Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+    Private ReadOnly dwg As String = Path.Combine(dir, "a.mdg")
+    Private ReadOnly env As New Dictionary(Of String, String) From {
+        {"MDRAF_LOG", Path.Combine(dir, "calls.log")}, {"MDRAF_PIDFILE", Path.Combine(dir, "host.pid")},
+        {"HOME", Path.Combine(dir, "home")}, {"MONO_REGISTRY_PATH", Path.Combine(dir, "registry")}}
+
+    Public Sub New()
+        File.WriteAllText(dwg, "drawing")
+    End Sub
+
+    Private Function StartMono(exe As String, args As String) As Process
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(OutDir, exe) & """ " & args) With {.UseShellExecute = False}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        For Each kv In env
+            psi.EnvironmentVariables(kv.Key) = kv.Value
+        Next
+        Return Process.Start(psi)
+    End Function
+
+    Private Shared Sub WaitFor(cond As Func(Of Boolean))
+        Dim sw = Stopwatch.StartNew()
+        Do Until cond() OrElse sw.ElapsedMilliseconds > 30000
+            Threading.Thread.Sleep(200)
+        Loop
+    End Sub
+
+    Private Function Calls() As String()
+        Return If(File.Exists(env("MDRAF_LOG")), File.ReadAllLines(env("MDRAF_LOG")), {})
+    End Function
+
+    Private Sub KillHost()
+        If File.Exists(env("MDRAF_PIDFILE")) Then Process.GetProcessById(CInt(File.ReadAllText(env("MDRAF_PIDFILE")))).Kill()
+    End Sub
+
+    <Fact>
+    Public Sub HandsTheFileToTheRunningHost()
+        Using host = StartMono("MDrafSpr64.exe", "")
+            Try
+                WaitFor(Function() File.Exists(env("MDRAF_PIDFILE")))
+                Using p = StartMono("SpiritDwgExec.exe", dwg)
+                    Assert.True(p.WaitForExit(60000))
+                End Using
+            Finally
+                host.Kill()
+            End Try
+        End Using
+        Assert.Contains(Calls(), Function(c) c.StartsWith("Caption()"))
+        Assert.Contains("OpenFile(""" & dwg & """) = True", Calls())
+    End Sub
+
+    <Fact>
+    Public Sub StartsTheHostWithTheFileWhenNoneRuns()
+        Assert.Empty(Process.GetProcessesByName("MDrafSpr64"))
+        ' The host program, once run, leaves the registry of an installed host (its server command too).
+        Using host = StartMono("MDrafSpr64.exe", "")
+            WaitFor(Function() File.Exists(env("MDRAF_PIDFILE")))
+            host.Kill()
+            host.WaitForExit()
+        End Using
+        File.Delete(env("MDRAF_PIDFILE"))
+        Try
+            Using p = StartMono("SpiritDwgExec.exe", dwg)
+                Assert.True(p.WaitForExit(60000))
+            End Using
+            WaitFor(Function() Calls().Contains("OpenFile(""" & dwg & """) = True"))
+            Assert.Contains("OpenFile(""" & dwg & """) = True", Calls())
+        Finally
+            KillHost()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WithNoFileTheFolderWindowStarts()
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(OutDir, "SpiritDwgExec.exe") & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p = Process.Start(psi)
+            Dim exited = p.WaitForExit(60000)
+            If Not exited Then p.Kill()
+            Assert.True(exited)
+            ' Form1_Load sets its fixed sample folder, which this machine does not have.
+            Assert.Contains("at SpiritDwgExec.Form1.Form1_Load", p.StandardOutput.ReadToEnd())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form1OpensEveryDrawingOfTheFolder()
+        MDrafWin.Host.Reset()
+        File.WriteAllText(Path.Combine(dir, "b.MDG"), "drawing")
+        Using f As New SpiritDwgExec.Form1()
+            f.Dir1.Path = dir
+            Assert.Equal({"a.mdg", "b.MDG"}, f.File1.Items.Cast(Of String))
+            f.GetType().GetMethod("execCAD_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+        End Using
+        Assert.Equal({dir & "\a.mdg", dir & "\b.MDG"}, MDrafWin.Host.Opened)
+    End Sub
+
+End Class
