@@ -14,13 +14,17 @@ Public Class SpiritDwgExecTests
         File.WriteAllText(dwg, "drawing")
     End Sub
 
-    Private Function StartMono(exe As String, args As String) As Process
-        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(OutDir, exe) & """ " & args) With {.UseShellExecute = False}
+    Private Function Run(program As String, args As String) As Process
+        Dim psi As New ProcessStartInfo(program, args) With {.UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         For Each kv In env
             psi.EnvironmentVariables(kv.Key) = kv.Value
         Next
         Return Process.Start(psi)
+    End Function
+
+    Private Function StartMono(exe As String, args As String) As Process
+        Return Run("mono", """" & Path.Combine(OutDir, exe) & """ " & args)
     End Function
 
     Private Shared Sub WaitFor(cond As Func(Of Boolean))
@@ -33,10 +37,6 @@ Public Class SpiritDwgExecTests
     Private Function Calls() As String()
         Return If(File.Exists(env("MDRAF_LOG")), File.ReadAllLines(env("MDRAF_LOG")), {})
     End Function
-
-    Private Sub KillHost()
-        If File.Exists(env("MDRAF_PIDFILE")) Then Process.GetProcessById(CInt(File.ReadAllText(env("MDRAF_PIDFILE")))).Kill()
-    End Sub
 
     <Fact>
     Public Sub HandsTheFileToTheRunningHost()
@@ -56,23 +56,21 @@ Public Class SpiritDwgExecTests
 
     <Fact>
     Public Sub StartsTheHostWithTheFileWhenNoneRuns()
-        Assert.Empty(Process.GetProcessesByName("MDrafSpr64"))
         ' The host program, once run, leaves the registry of an installed host (its server command too).
         Using host = StartMono("MDrafSpr64.exe", "")
             WaitFor(Function() File.Exists(env("MDRAF_PIDFILE")))
             host.Kill()
             host.WaitForExit()
         End Using
-        File.Delete(env("MDRAF_PIDFILE"))
-        Try
-            Using p = StartMono("SpiritDwgExec.exe", dwg)
-                Assert.True(p.WaitForExit(60000))
-            End Using
-            WaitFor(Function() Calls().Contains("OpenFile(""" & dwg & """) = True"))
-            Assert.Contains("OpenFile(""" & dwg & """) = True", Calls())
-        Finally
-            KillHost()
-        End Try
+        ' The launcher runs where no other host process can be seen (a PID namespace of its own); the
+        ' host it starts there ends with the namespace, once it has logged its calls or after 30 s.
+        Dim script = Path.Combine(dir, "run.sh")
+        File.WriteAllText(script, "mono ""$1"" ""$2""" & vbLf & "for i in $(seq 150); do grep -q OpenFile ""$MDRAF_LOG"" && break; sleep 0.2; done" & vbLf)
+        Using p = Run("unshare", "-fp --mount-proc sh """ & script & """ """ & Path.Combine(OutDir, "SpiritDwgExec.exe") & """ " & dwg)
+            Assert.True(p.WaitForExit(90000))
+        End Using
+        Assert.Contains("OpenFile(""" & dwg & """) = True", Calls())
+        Assert.DoesNotContain(Calls(), Function(c) c.StartsWith("Caption()"))
     End Sub
 
     <Fact>
