@@ -32,14 +32,6 @@ Public Class DatumTargetTests
         Ui.Run(Sub() f.btn_ok.PerformClick())
     End Sub
 
-    Private Shared Sub Leave(f As Form, handler As String)
-        Ui.Run(Sub() f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty}))
-    End Sub
-
-    Private Shared Function Ents() As String()
-        Return Host.Entities.Select(Function(e) e.Kind & " " & String.Join(" ", If(e.P, {}).Select(Function(d) Math.Round(d, 3) + 0.0)) & " " & e.Text & " c" & e.Color).ToArray()
-    End Function
-
     Private Function Key(name As String) As String
         Return File.ReadAllLines(ini).First(Function(l) l.StartsWith(name & "=")).Substring(name.Length + 1)
     End Function

@@ -36,6 +36,16 @@ Public Module Ui
         End Try
     End Sub
 
+    ''' <summary>Calls a form's handler by name (a Leave check), closing the message boxes it shows.</summary>
+    Public Sub Leave(f As Form, handler As String)
+        Run(Sub() f.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty}))
+    End Sub
+
+    ''' <summary>What the host stand-in holds, one "kind coordinates text cColour" line an entity.</summary>
+    Public Function Ents() As String()
+        Return MDrafWin.Host.Entities.Select(Function(e) e.Kind & " " & String.Join(" ", If(e.P, {}).Select(Function(d) Math.Round(d, 3) + 0.0)) & " " & e.Text & " c" & e.Color).ToArray()
+    End Function
+
     Private Function MessageText(f As Form) As String
         Dim fi = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         If fi IsNot Nothing Then Return CStr(fi.GetValue(f))

@@ -45,15 +45,4 @@ Partial Class fmMain
         DbObj.SelOffAll()
         DocObj.ReDrawAll()
     End Sub
-
-    '   *************************************************
-    '   * コンボの色番号 → 作図色番号                  *
-    '   *   1～8 そのまま、9～16 ユーザー色 256～263、  *
-    '   *   17 以降は色選択の番号 + 16                  *
-    '   *************************************************
-    Private Function DrawColor(ByVal C_NO As Integer) As Integer
-        If C_NO > 16 Then Return C_NO - 16
-        If C_NO > 8 Then Return C_NO + 247
-        Return C_NO
-    End Function
 End Class

@@ -90,13 +90,6 @@ Partial Friend Class WeldingSymbol
         ec += 1
     End Sub
 
-    ' コンボの色番号 → 作図色番号（1～8 そのまま、9～16 ユーザー色 256～263、17 以降は色選択の番号 + 16）
-    Private Function DrawColor(ByVal C_NO As Integer) As Integer
-        If C_NO > 16 Then Return C_NO - 16
-        If C_NO > 8 Then Return C_NO + 247
-        Return C_NO
-    End Function
-
     '*****表面形状（Bar_No 0:平ら 1:上に凸 2:下に凸 3:止端仕上げ 4:なし）*****
     ' 上側で 1 は凸、下側では基線側へ膨らむのでへこみ（ボタンの表示と同じ）。
     Private Sub Bar_syori(ByVal jg As Integer, ByVal No As Short, ByVal T() As Double)

@@ -226,5 +226,11 @@ End Function
         Return lngRet <> 0
     End Function
 
+    ' コンボの色番号 → 作図色番号（1～8 そのまま、9～16 ユーザー色 256～263、17 以降は色選択の番号 + 16）
+    Public Function DrawColor(ByVal C_NO As Integer) As Integer
+        If C_NO > 16 Then Return C_NO - 16
+        If C_NO > 8 Then Return C_NO + 247
+        Return C_NO
+    End Function
 
 End Module
