@@ -263,16 +263,19 @@ Public Class GarviRixTests
         Dim t(2) As V, c As V
         Assert.True(New mCalTgn()._kCalcTangentCircR2T(2, P(3, 0), P(0, 3), Line(-10, 0, 10, 0), Line(0, -10, 0, 10), t, c))
         Assert.Equal("(2,2)", S({c}))
+        Assert.Equal({"(2,0)", "(0,2)"}, t.Take(2).Select(Function(q) S({q})))
         Assert.True(New mCalTgn()._kCalcTangentCircR2T(1.5, P(2, 0), P(0.8, 2.4), Line(-10, 0, 10, 0), Circle(0, 3, 1), t, c))
         Assert.Equal("(2,1.5)", S({c}))
+        Assert.Equal({"(2,0)", "(0.8,2.4)"}, t.Take(2).Select(Function(q) S({q})))
     End Sub
 
     <Fact>
     Public Sub CircleOfRadiusThroughAPointTouchingALine()
-        ' Radius 2 through (0,2) touching the x axis: centres (±2,2); the pick (2,0) chooses (2,2).
+        ' Radius 2 through (0,2) touching the x axis: centres (±2,2); the pick (2,0) chooses (2,2), touching at (2,0).
         Dim t, c As V
         Assert.True(New mCalTgn()._kCalcTangCircRTP(2, P(2, 0), P(0, 2), P(2, 0), Line(-10, 0, 10, 0), t, c) > 0)
         Assert.Equal("(2,2)", S({c}))
+        Assert.Equal("(2,0)", S({t}))
     End Sub
 
 End Class

@@ -427,6 +427,7 @@ Public Class mCalTgn
 		Dim new_pp0 As Vector
 		Dim work1(1) As Vector, work2(1) As Vector
 		Dim pout0, pout1 As Vector
+		Dim pcEntTr0 As CMxEnt = pcEnt0, pcEntTr1 As CMxEnt = pcEnt1
 
 		' Pairs made of lines, circles and arcs are solved in closed form. A pair holding type 4
 		' or 5 leaves the Select (Exit Select ends only the inner one) and goes to the iterative
@@ -440,6 +441,7 @@ Public Class mCalTgn
 						Exit Select
 					Case 1
 						If circ2TRlinLin(pcEnt0.Line, pcEnt1.Line, vtT0, vtT1, dR, pvtC) = True Then
+							Call czSetTangentPts(pvtC, vtT0, vtT1, pcEnt0, pcEnt1, vtTrs)
 							_kCalcCirc2TR = 1
 							Exit Function
 						Else : _kCalcCirc2TR = 0
@@ -447,6 +449,7 @@ Public Class mCalTgn
 						End If
 					Case 2, 3
 						If circ2TRlinCar(pcEnt0, pcEnt1, vtT0, vtT1, dR, pvtC) = True Then
+							Call czSetTangentPts(pvtC, vtT0, vtT1, pcEnt0, pcEnt1, vtTrs)
 							_kCalcCirc2TR = 1
 							Exit Function
 						Else : _kCalcCirc2TR = 0
@@ -464,6 +467,7 @@ Public Class mCalTgn
 						Exit Select
 					Case 1
 						If circ2TRlinCar(pcEnt1, pcEnt0, vtT1, vtT0, dR, pvtC) = True Then
+							Call czSetTangentPts(pvtC, vtT0, vtT1, pcEnt0, pcEnt1, vtTrs)
 							_kCalcCirc2TR = 1
 							Exit Function
 						Else : _kCalcCirc2TR = 0
@@ -471,6 +475,7 @@ Public Class mCalTgn
 						End If
 					Case 2, 3
 						If circ2TRcarCar(pcEnt1, pcEnt0, vtT1, vtT0, dR, pvtC) = True Then
+							Call czSetTangentPts(pvtC, vtT0, vtT1, pcEnt0, pcEnt1, vtTrs)
 							_kCalcCirc2TR = 1
 							Exit Function
 						Else : _kCalcCirc2TR = 0
@@ -634,6 +639,7 @@ Public Class mCalTgn
 		End Select
 
 		pvtC = work1(found - 1)
+		Call czSetTangentPts(pvtC, vtT0, vtT1, pcEntTr0, pcEntTr1, vtTrs)
 		_kCalcCirc2TR = 1
 		Exit Function
 
@@ -698,6 +704,7 @@ Public Class mCalTgn
 					perp_prj = _kVecCalcRotVec(PID2, pp(0))
 					perp_prj = _kVecCalcAddVec(perp_prj, vtP)
 					pvtC = perp_prj
+					fgGetValDistNear(pcEnt, pvtC, vts_pa, pvtTr, t)
 					_kCalcTangCircRTP = 1
 					Exit Function
 				End If
@@ -708,6 +715,7 @@ Public Class mCalTgn
 				perp_prj = _kVecCalcMulVec(dR / vt_i, perp_prj)
 				perp_prj = _kVecCalcAddVec(perp_prj, vtP)
 				pvtC = perp_prj
+				fgGetValDistNear(pcEnt, pvtC, vts_pa, pvtTr, t)
 				_kCalcTangCircRTP = 1
 				Exit Function
 			End If
@@ -722,6 +730,7 @@ Public Class mCalTgn
 			' is returned without a search.
 			If kVecCalcCheckEquPnt(work2(0), work2(1)) Then
 				pvtC = work2(0)
+				fgGetValDistNear(pcEnt, pvtC, vts_pa, pvtTr, t)
 				_kCalcTangCircRTP = 1
 				Exit Function
 			End If
@@ -810,6 +819,7 @@ Public Class mCalTgn
 		End Select
 
 		pvtC = work1(fls - 1)
+		fgGetValDistNear(pcEnt, pvtC, vts_pa, pvtTr, t)
 		_kCalcTangCircRTP = 1
 		Exit Function
 	End Function
@@ -1173,6 +1183,19 @@ Public Class mCalTgn
 		End Select
 	End Function
 
+
+	'****************************************************************************************
+	'*** czSetTangentPts	: Set the tangent points of the circle at pvtC on both entity objects
+	'Arguments
+	'   pvtC(R)           :coordinate value of center pt.
+	'   vtT0, vtT1(R)     :coordinate values of the control pts on pcEnt0, pcEnt1
+	'   vtTrs(W)          :address to save the tangent points on pcEnt0, pcEnt1
+	'******************************************************************************************
+	Private Sub czSetTangentPts(ByVal pvtC As Vector, ByVal vtT0 As Vector, ByVal vtT1 As Vector, ByVal pcEnt0 As CMxEnt, ByVal pcEnt1 As CMxEnt, ByRef vtTrs() As Vector)
+		Dim dist As Double
+		fgGetValDistNear(pcEnt0, pvtC, vtT0, vtTrs(0), dist)
+		fgGetValDistNear(pcEnt1, pvtC, vtT1, vtTrs(1), dist)
+	End Sub
 
 	Private Sub _kProjT_Get(ByVal pVt0 As Vector, ByVal pVt1 As Vector, ByVal x As Double, ByVal y As Double, ByRef pT As Double)
 		Dim a As Double
