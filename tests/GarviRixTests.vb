@@ -171,10 +171,15 @@ Public Class GarviRixTests
 
     <Fact>
     Public Sub GetFileImageWritesAPictureOfTheDrawing()
+        ' A line across x = 200 at y = 100 (y up): in the 400x300 picture only row 199 of column 200 is dark.
         Dim png = Path.Combine(Tmp, "a.png")
+        Call New MDrafWin.Database().putLine(100, 100, 300, 100)
         Assert.True(New CsMdraf().GetFileImage(Path.Combine(Tmp, "a.mdz"), png))
         Using b As New Bitmap(png)
             Assert.Equal(New Size(400, 300), b.Size)
+            Dim dark = Function(x As Integer) Enumerable.Range(0, 300).Where(Function(y) b.GetPixel(x, y).R < 128).ToArray()
+            Assert.Equal({199}, dark(200))
+            Assert.Empty(dark(50))
         End Using
     End Sub
 
