@@ -26,12 +26,20 @@ Public Class SpiritExec64Tests
             End Get
         End Property
 
-        ''' <summary>Starts out/proj/exe under mono with args; registry: the run's own unless given.</summary>
-        Public Sub Start(proj As String, exe As String, args As String, Optional registry As String = Nothing)
+        ''' <summary>Starts out/proj/exe under mono with args; registry: the run's own unless given. Given
+        ''' shell lines to run after it, it runs in a PID namespace of its own, where no other process
+        ''' can be seen; what it starts there ends with the namespace.</summary>
+        Public Sub Start(proj As String, exe As String, args As String, Optional registry As String = Nothing, Optional aloneThen As String = Nothing)
             Dim root = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", ".."))
-            Dim si As New ProcessStartInfo("mono", "--trace=M:Microsoft.VisualBasic.Interaction:MsgBox,M:System.Windows.Forms.MessageBox:Show """ &
-                                           Path.Combine(root, "out", proj, exe) & """ " & args) With {
+            Dim monoArgs = "--trace=M:Microsoft.VisualBasic.Interaction:MsgBox,M:Microsoft.VisualBasic.Interaction:CreateObject," &
+                           "M:System.Windows.Forms.MessageBox:Show """ & Path.Combine(root, "out", proj, exe) & """ " & args
+            Dim si As New ProcessStartInfo("mono", monoArgs) With {
                 .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+            If aloneThen IsNot Nothing Then
+                File.WriteAllText(Path.Combine(Dir, "run.sh"), "mono ""$@""" & vbLf & aloneThen & vbLf)
+                si.FileName = "unshare"
+                si.Arguments = "-fp --mount-proc --kill-child sh """ & Path.Combine(Dir, "run.sh") & """ " & monoArgs
+            End If
             si.EnvironmentVariables("MONO_IOMAP") = "all"
             si.EnvironmentVariables("MDRAF_LOG") = LogFile
             si.EnvironmentVariables("MDRAF_PIDFILE") = PidFile
@@ -86,9 +94,10 @@ Public Class SpiritExec64Tests
     Public Sub OpensTheFileInANewHost()
         Dim r As New Run
         Dim f = Drawing(r)
-        r.Start("SpiritExec64", "SpiritExec64.exe", f)
-        r.WaitFor()
+        r.Start("SpiritExec64", "SpiritExec64.exe", f, , "")    ' where no host process can be seen
+        Dim out = r.WaitFor()
         Assert.Equal(0, r.P.ExitCode)
+        Assert.Contains("ENTER: Microsoft.VisualBasic.Interaction:CreateObject", out)    ' made, not attached to
         For Each c In {"Visible(True)", "Enable(True)", "GetOpenOmit() = False", "OpenInitDlg(True)", "OpenFile(""" & f & """) = True"}
             Assert.Contains(c, r.Log)
         Next
@@ -102,16 +111,10 @@ Public Class SpiritExec64Tests
         host.Start("MDrafWin", "MDrafSpr64.exe", "", Path.Combine(r.Dir, "registry"))
         Assert.NotEqual(0, host.HostPid())
         host.WaitFor("x", 0)
-        r.Start("SpiritExec64", "SpiritExec64.exe", f)
-        r.WaitFor()
-        Dim started = r.HostPid(5)
-        Try
-            Assert.NotEqual(0, started)
-            Assert.False(Process.GetProcessById(started).HasExited)
-            Assert.Contains("OpenFile(""" & f & """) = True", r.Log)
-        Finally
-            If started <> 0 Then Process.GetProcessById(started).Kill()
-        End Try
+        ' where no host process can be seen; the host it starts there writes its pid and ends with the namespace
+        r.Start("SpiritExec64", "SpiritExec64.exe", f, , "for i in $(seq 50); do kill -0 $(cat ""$MDRAF_PIDFILE"") && echo host runs && break; sleep 0.1; done 2>/dev/null")
+        Assert.Contains("host runs", r.WaitFor())
+        Assert.Contains("OpenFile(""" & f & """) = True", r.Log)
     End Sub
 
     <Fact>

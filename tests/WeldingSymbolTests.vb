@@ -211,8 +211,8 @@ Public Class WeldingSymbolTests
         f.Hide()
     End Sub
 
-    ' 終了 ends the program (VB End), so it runs as a child process on a display of its own,
-    ' and the button is clicked as a user would.
+    ' 終了 ends the program (VB End), so it runs as a child process on a display of its own, in a PID
+    ' namespace of its own (it refuses to start beside another copy), and the button is clicked as a user would.
     <Fact>
     Public Sub EndUnlocksTheHostAndExits()
         Host.Install()
@@ -222,7 +222,7 @@ Public Class WeldingSymbolTests
             "for i in $(seq 100); do sleep 0.2; b=$(for w in $(xdotool search --onlyvisible --name . 2>/dev/null); do echo $w $(xdotool getwindowname $w 2>/dev/null); done | grep ' 終了$' | cut -d' ' -f1 | head -1); [ -n ""$b"" ] && break; done" & vbLf &
             "xdotool mousemove --window ""$b"" 5 5 click 1" & vbLf &
             "timeout 20 tail --pid=$p -f /dev/null && echo ended || kill $p" & vbLf)
-        Dim psi As New ProcessStartInfo("xvfb-run", "-a -s ""-screen 0 1280x1024x24"" bash """ & script & """ """ & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim psi As New ProcessStartInfo("xvfb-run", "-a -s ""-screen 0 1280x1024x24"" unshare -fp --mount-proc bash """ & script & """ """ & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         psi.EnvironmentVariables("MDRAF_LOG") = log
         Using p = Process.Start(psi)
             Dim out = p.StandardOutput.ReadToEnd()
