@@ -107,6 +107,7 @@ Public Class FinishMarkTests
         Assert.Equal({110.5, 68, 144.75, 68}, R(ents(2).P))           ' bar lengthened to hold "Ra 1.6"
         Assert.Equal({110.5, 68, 1.95}, R(ents(3).P))                 ' all-around circle
         Assert.Equal({"研削", "Ra 1.6", "0.5"}, Texts())
+        Assert.Equal(5, Host.DefJust)                                 ' justification put back after the texts
         Dim block = ents.Last()
         Assert.Equal("block", block.Kind)
         Assert.Equal(Enumerable.Range(1, ents.Count - 1), block.Members)
@@ -116,9 +117,10 @@ Public Class FinishMarkTests
 
     <Fact>
     Public Sub PlaceDrawsTypesTrianglesWaveAndLeader()
-        Dim f = Open("Type=2", "JIS=2")
-        Place(f, "0,0")
+        Dim f = Open("Type=2", "JIS=1")
+        Place(f, "0,0", "20,-5")
         Assert.Contains(Host.Entities, Function(e) e.Kind = "circle" AndAlso R(e.P).SequenceEqual({-0.45, 3.45, 1.95}))
+        Assert.Single(Host.Calls, Function(c) c.StartsWith("GetPoint"))  ' 要求事項 無し: no leader, though JIS is on
         Assert.DoesNotContain(Host.Entities, Function(e) e.Kind = "block")
 
         Host.Reset()

@@ -3,9 +3,10 @@ Partial Class frmShiageEx
     ''' Places in the host the symbol the preview (DrawOVL) shows. The preview's dots are mapped to
     ''' the drawing with the check mark's lower point (55,100) on the picked point, y turned upward,
     ''' 0.1 mm per dot times gRitu, and like getStrLength divided by GetEnvPscale. Texts a to f are
-    ''' spaced by gSh; their lengths (getStrLength with gSw, gShh) lengthen the bars. With gJISOK a
-    ''' second point draws a leader with an arrow from the nearer end of the base line. A cancelled
-    ''' first pick draws nothing. True keeps the dialog; False (a host error) ends the program.
+    ''' spaced by gSh; their lengths (getStrLength with gSw, gShh) lengthen the bars. With gJISOK and
+    ''' SiageMode 1 (where the form offers it) a second point draws a leader with an arrow from the
+    ''' nearer end of the base line. A cancelled first pick draws nothing. True keeps the dialog;
+    ''' False (a host error) ends the program.
     ''' </summary>
     Private Function DrawSiageKigou() As Boolean
         Dim xy(2) As Double
@@ -30,6 +31,7 @@ Partial Class frmShiageEx
                         p(0) = tx : p(1) = ty
                         DbObj.SetDefJust(just)
                         ids.Add(DbObj.putText(p, str))
+                        DbObj.SetDefJust(5)
                     End Sub
             Dim W = Function(str As String) If(str = "", 0, getStrLength(str, gSw, gShh) + gap)
 
@@ -76,7 +78,7 @@ Partial Class frmShiageEx
             End If
             L(10, 100, 190, 100)
 
-            If gJISOK = True Then
+            If gJISOK = True And SiageMode = 1 Then
                 Call LanrilorSetStber("引出線の先端を指示して下さい", "仕上げ記号の引出線", "仕上げ記号", "")
                 If DbObj.GetPoint(xy) = True Then
                     Dim sx As Double = If(xy(0) < X(100), X(10), X(190))
