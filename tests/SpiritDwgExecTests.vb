@@ -73,18 +73,32 @@ Public Class SpiritDwgExecTests
         Assert.DoesNotContain(Calls(), Function(c) c.StartsWith("Caption()"))
     End Sub
 
+    ' With no file the folder window lists the sample folder an installed host leaves (the host
+    ' stand-in's Install, as `./start.sh host` runs it); 実行 is clicked as a user would.
     <Fact>
-    Public Sub WithNoFileTheFolderWindowStarts()
-        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(OutDir, "SpiritDwgExec.exe") & """") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True}
-        psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        Using p = Process.Start(psi)
-            Dim exited = p.WaitForExit(60000)
-            If Not exited Then p.Kill()
-            Assert.True(exited)
-            ' Form1_Load sets its fixed sample folder, which this machine does not have.
-            Assert.Contains("at SpiritDwgExec.Form1.Form1_Load", p.StandardOutput.ReadToEnd())
-        End Using
+    Public Sub WithNoFileTheFolderWindowOpensTheSampleDrawings()
+        MDrafWin.Host.Install()
+        Dim drawings = {Path.GetRandomFileName() & ".mdg", Path.GetRandomFileName() & ".MDG"}
+        Dim script = Path.Combine(dir, "click.sh")
+        File.WriteAllText(script, "mono ""$1"" & p=$!" & vbLf &
+            "for i in $(seq 100); do sleep 0.2; b=$(for w in $(xdotool search --onlyvisible --name . 2>/dev/null); do echo $w $(xdotool getwindowname $w 2>/dev/null); done | grep ' 実　行$' | cut -d' ' -f1 | head -1); [ -n ""$b"" ] && break; done" & vbLf &
+            "xdotool mousemove --window ""$b"" 5 5 click 1" & vbLf &
+            "for i in $(seq 100); do sleep 0.2; [ ""$(grep -c OpenFile ""$MDRAF_LOG"")"" = 2 ] && break; done 2>/dev/null; kill $p" & vbLf)
+        Try
+            For Each d In drawings
+                File.WriteAllText(Path.Combine(MDrafWin.Host.SampleFolder, d), "drawing")
+            Next
+            Using p = Run("xvfb-run", "-a -s ""-screen 0 1280x1024x24"" bash """ & script & """ """ & Path.Combine(OutDir, "SpiritDwgExec.exe") & """")
+                Assert.True(p.WaitForExit(90000))
+            End Using
+        Finally
+            For Each d In drawings
+                File.Delete(Path.Combine(MDrafWin.Host.SampleFolder, d))
+            Next
+        End Try
+        For Each d In drawings
+            Assert.Contains("OpenFile(""""" & MDrafWin.Host.SampleFolder & "\" & d & """"") = True", Calls())
+        Next
     End Sub
 
     <Fact>

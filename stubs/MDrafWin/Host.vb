@@ -1,5 +1,5 @@
 ' Stand-in for the host CAD: the state that all its COM objects share (the CAD is single-instance),
-' the call log, and the registry values an installed CAD leaves behind.
+' the call log, and the registry values and sample folder an installed CAD leaves behind.
 Imports System.Globalization
 Imports Microsoft.Win32
 
@@ -35,6 +35,8 @@ Public Module Host
     Public Picks As Queue(Of String) = ReadPicks()
     Public Window As HostForm
     Public Const Caption As String = "Host CAD stand-in"
+    ''' <summary>The sample folder an installed host leaves, drive letter dropped (010's folder window lists it).</summary>
+    Public Const SampleFolder As String = "/Program Files/Sybelix/M-Draf Spirit 2010/Sample"
 
     ''' <summary>Back to a fresh host: nothing drawn, opened or logged; picks re-read from MDRAF_PICKS.</summary>
     Public Sub Reset()
@@ -77,7 +79,8 @@ Public Module Host
     End Function
 
     ''' <summary>Writes, where absent, the registry values the parts read from an installed host:
-    ''' StylePath/ExecPath/SamplePath of each version key they name, and the HKCR server command.</summary>
+    ''' StylePath/ExecPath/SamplePath of each version key they name, and the HKCR server command;
+    ''' creates SampleFolder where it can.</summary>
     Public Sub Install()
         Dim home = Environment.GetEnvironmentVariable("MDRAF_HOME")
         If String.IsNullOrEmpty(home) Then home = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mdrafspr")
@@ -96,6 +99,11 @@ Public Module Host
         Next
         SetAbsent(Registry.LocalMachine, "Software\Sybelix\Spirit\2016\General", values)
         SetAbsent(Registry.ClassesRoot, "MdrafWin.Document\protocol\StdFileEditing\server", New Dictionary(Of String, String) From {{"", exe}})
+        Try
+            Directory.CreateDirectory(SampleFolder)
+        Catch ex As Exception   ' e.g. / not writable for this user
+            Console.Error.WriteLine(SampleFolder & ": " & ex.Message)
+        End Try
     End Sub
 
     Private Sub SetAbsent(root As RegistryKey, key As String, values As Dictionary(Of String, String))

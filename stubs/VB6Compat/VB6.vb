@@ -208,7 +208,7 @@ Namespace VB6
 
     Friend Module Paths
         ''' <summary>The full path of an existing folder, without a trailing separator (except a root).
-        ''' Off Windows a drive letter is dropped, as MONO_IOMAP does for the file functions.</summary>
+        ''' Off Windows a drive letter is dropped (X:\a\b is /a/b), which MONO_IOMAP does not do.</summary>
         Friend Function FullDir(value As String) As String
             Dim p = value.Replace("\"c, IO.Path.DirectorySeparatorChar)
             If IO.Path.DirectorySeparatorChar = "/"c AndAlso p Like "[A-Z]:*" Then p = p.Substring(2)
