@@ -49,17 +49,24 @@ Public Class Project1Tests
     End Function
 
     <Fact>
-    Public Sub CommandLineConvertsTifAndPngToBmpAndJpg()
+    Public Sub CommandLineConvertsTifPngAndGifToBmpAndJpg()
         Dim code As Integer?
         RunPart("""" & NewImage("a.png", ImageFormat.Png) & """ """ & Path.Combine(Dir, "a.bmp") & """", 60, code)
         Assert.Equal(1, code)
         RunPart(NewImage("b.tif", ImageFormat.Tiff) & " " & Path.Combine(Dir, "b.jpg"), 60, code)
         Assert.Equal(1, code)
-        Using bmp = Image.FromFile(Path.Combine(Dir, "a.bmp")), jpg = Image.FromFile(Path.Combine(Dir, "b.jpg"))
+        Dim gif = NewImage("c.gif", ImageFormat.Gif)
+        RunPart(gif & " " & Path.Combine(Dir, "c.bmp"), 60, code)
+        Assert.Equal(1, code)
+        Using bmp = Image.FromFile(Path.Combine(Dir, "a.bmp")), jpg = Image.FromFile(Path.Combine(Dir, "b.jpg")),
+              src As New Bitmap(gif), back As New Bitmap(Path.Combine(Dir, "c.bmp"))
             Assert.Equal(ImageFormat.Bmp, bmp.RawFormat)
             Assert.Equal(New Size(40, 30), bmp.Size)
             Assert.Equal(ImageFormat.Jpeg, jpg.RawFormat)
             Assert.Equal(New Size(40, 30), jpg.Size)
+            Assert.Equal(New Size(40, 30), back.Size)
+            Assert.Equal(src.GetPixel(1, 1), back.GetPixel(1, 1))
+            Assert.Equal(src.GetPixel(2, 2), back.GetPixel(2, 2))
         End Using
     End Sub
 

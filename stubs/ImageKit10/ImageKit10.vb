@@ -126,7 +126,10 @@ Namespace Global.AxImageKit10Lib
                 If _kit.Image Is Nothing Then Throw New InvalidOperationException("no image")
                 Select Case kind
                     Case ImageKit10Lib.SaveFileConstants.SaveFileBmp
-                        _kit.Image.Save(FileName, ImageFormat.Bmp)
+                        ' An indexed image is saved as a 24-bit copy: the 8-bit BMP written for it cannot be read back.
+                        Using img = Copy(_kit.Image, If((_kit.Image.PixelFormat And PixelFormat.Indexed) <> 0, PixelFormat.Format24bppRgb, PixelFormat.DontCare))
+                            img.Save(FileName, ImageFormat.Bmp)
+                        End Using
                     Case ImageKit10Lib.SaveFileConstants.SaveFileJpg
                         Dim jpeg = ImageCodecInfo.GetImageEncoders().First(Function(c) c.FormatID = ImageFormat.Jpeg.Guid)
                         Using q As New EncoderParameters(1)
