@@ -112,10 +112,17 @@ Public Class Application
     End Function
 
     ''' <summary>The drawing properties of a file; ret = 1 when the file could be read, else 0.
-    ''' The stand-in knows no drawing format, so a readable file has no properties.</summary>
+    ''' The stand-in's drawing file carries them as plain "name=value" lines (UTF-8), given in file order.</summary>
     Public Function GetFilePropArray(ByVal file As String, ByRef ret As Short) As Object
+        Dim props As New PropArray()
         ret = If(IO.File.Exists(file), 1S, 0S)
-        Return Log(Of Object)("GetFilePropArray", New PropArray(), file, ret)
+        If ret = 1 Then
+            For Each l In IO.File.ReadAllLines(file)
+                Dim kv = l.Split({"="c}, 2)
+                If kv.Length = 2 Then props.Items.Add(New KeyValuePair(Of String, String)(kv(0), kv(1)))
+            Next
+        End If
+        Return Log(Of Object)("GetFilePropArray", props, file, ret)
     End Function
 End Class
 
