@@ -10,14 +10,16 @@ Public Module Ui
     Public Sub Run(action As Action, Optional answer As DialogResult = DialogResult.OK,
                    Optional onDialog As Action(Of Form) = Nothing)
         Messages.Clear()
-        Dim seen As New HashSet(Of Form)
+        Dim seen As New HashSet(Of Form), boxes As New List(Of Form)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick,
             Sub()
+                seen.RemoveWhere(Function(s) Not s.Visible)  ' a default-instance dialog may be shown again
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                     If Not f.Visible OrElse seen.Contains(f) Then Continue For
                     If f.GetType().Name.Contains("MessageBox") Then
                         seen.Add(f)
+                        boxes.Add(f)
                         Messages.Add(f.Text & ": " & MessageText(f))
                         f.DialogResult = answer
                         f.Close()
@@ -33,6 +35,7 @@ Public Module Ui
         Finally
             t.Stop()
             t.Dispose()
+            boxes.ForEach(Sub(b) b.Dispose())  ' now, while their owners stand (a finalizer would lay out a finalized owner)
         End Try
     End Sub
 

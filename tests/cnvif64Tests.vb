@@ -1,5 +1,5 @@
 ' 002_cnvif64: the batch converter. Its start ends at the protector (as it must), so the tests build
-' Form1 without showing it (Load and its gate do not run), set what Load sets after the gate, and drive
+' Form1 without running its Load (and its gate): not shown, or shown with Load left out; set what Load sets after the gate, and drive
 ' the form's own handlers.
 Imports System.Reflection
 Imports cnvif64
@@ -111,6 +111,27 @@ Public Class cnvif64Tests
         Assert.Contains("a.dxf は存在します。", Ui.Messages(0))
         Assert.Equal("drawing a.dxf", File.ReadAllText(Path.Combine(dst, "a.dxf")))
         Assert.StartsWith("converted from", File.ReadAllText(Path.Combine(dst, "a2.dxf")))
+    End Sub
+
+    <Fact>
+    Public Sub EverySelectedFileWithAnExistingOutputIsAskedAboutAndConverted()
+        Dim src = NewDir("a.mdg", "b.mdg", "c.mdg"), dst = NewDir("a.dxf", "b.dxf")
+        Dim f = NewForm(src, dst)
+        ' Shown, as its user sees it (without its Load, which ends at the protector): dialogs then disable it.
+        RemoveHandler f.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), f, "Form1_Load"), EventHandler)
+        f.Show()
+        f.srcFileList.SetSelected(0, True)
+        f.srcFileList.SetSelected(1, True)
+        Ui.Run(Sub() Handle(f, "cnvExec_Click"), DialogResult.Yes,
+               Sub(d)
+                   Dim f3 = DirectCast(d, Form3)
+                   f3.newFileName.Text = Path.GetFileNameWithoutExtension(Module1.srcFile) & "2.dxf"
+                   f3.BeginInvoke(Sub() f3.Command1.PerformClick())
+               End Sub)
+        cnvif64.My.MyProject.Forms.Form3 = Nothing  ' disposed while Form1, its owner, stands; then Form1 too
+        cnvif64.My.MyProject.Forms.Form1 = Nothing
+        Assert.Equal(2, Ui.Messages.Count)
+        Assert.Equal({"a.dxf", "a2.dxf", "b.dxf", "b2.dxf"}, Directory.GetFiles(dst).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
     End Sub
 
     <Fact>

@@ -37,9 +37,13 @@ Namespace VB6
             End Set
         End Property
 
-        ''' <summary>Reads the folder again.</summary>
+        ''' <summary>Reads the folder again; the selected names stay selected (Mono refreshes on each Enabled change).</summary>
         Public Overrides Sub Refresh()
+            Dim kept = SelectedItems.Cast(Of String).ToArray()
             Fill()
+            For Each f In kept
+                If Items.Contains(f) Then SetSelected(Items.IndexOf(f), True)
+            Next
             MyBase.Refresh()
         End Sub
 
