@@ -210,13 +210,18 @@ Public Class cnvif64Tests
     End Sub
 
     <Fact>
-    Public Sub TheParameterDialogChoiceBecomesTheParameterFile()
+    Public Sub TheParameterDialogChoiceIsLoadedByTheNextConversion()
         Dim prm = NewDir("mine.pry")
-        Dim f = NewForm(NewDir(), NewDir())
-        SetDXFParam(prm & "\mine.pry")
+        Dim f = NewForm(NewDir("a.mdg"), NewDir())
+        Environment.SetEnvironmentVariable("MDRAF_DXFPARAM", prm & "\mine.pry")
         Handle(f, "dxfParam_Click")
+        Environment.SetEnvironmentVariable("MDRAF_DXFPARAM", Nothing)
         Assert.Equal("mine.pry", f.dispPrmName.Text)
-        Assert.True(File.Exists(Module1.dxfParamPath & Module1.dxfParamFile))
+        Handle(f, "CmdFlAll_Click")
+        Ui.Run(Sub() Handle(f, "cnvExec_Click"))
+        Handle(f, "dxfParam_Click")  ' opened again without a choice, the dialog names the file in use
+        Assert.Equal(prm & "\", Module1.dxfParamPath)
+        Assert.Equal("mine.pry", Module1.dxfParamFile)
     End Sub
 
 End Class

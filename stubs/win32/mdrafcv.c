@@ -3,6 +3,7 @@
  * copy of the input under one line naming the conversion mode, and appends one line per conversion to
  * convert.log in the log folder it is given. The DXF-parameter functions answer from the parameter file
  * last given to SetDXFParam, read as "key=value" lines (Paper=1, OldCnv=1); a DXF has one layout here.
+ * The parameter dialog answers the file named by MDRAF_DXFPARAM (the user's choice) when set.
  * The protector always refuses, as a licence stand-in must.
  * Strings come as UTF-8 (Mono); the callers' "\" separators become "/" and a drive letter is dropped. */
 #include <stdio.h>
@@ -76,14 +77,17 @@ int GetDxfPrmOldCnv(void) { return prm_flag("OldCnv"); }
 int GetDxfLayoutCnt(const char *dxf) { (void)dxf; return 1; }
 void GetDxfLayoutName(int pos, char *layout) { (void)pos; strcpy(layout, "Model"); }
 
-/* The parameter dialog: answers OK with the parameter file in use (folder and name), or leaves the
- * buffers empty (cancel) when none was set. */
+/* The parameter dialog: answers OK with the user's choice, the parameter file named by MDRAF_DXFPARAM
+ * when set, else the file in use (folder and name); it leaves the buffers empty (cancel) when neither is set. */
 void DlgDxfParam(int hwnd, char *prmPath, char *prmFile, int bLoad)
 {
     (void)hwnd; (void)bLoad;
-    char *slash = strrchr(prm_file, '/');
+    char chosen[4096];
+    const char *env = getenv("MDRAF_DXFPARAM");
+    unix_path(chosen, env && *env ? env : prm_file, sizeof chosen);
+    char *slash = strrchr(chosen, '/');
     if (!slash) return;
-    snprintf(prmPath, 1024, "%.*s", (int)(slash - prm_file), prm_file);
+    snprintf(prmPath, 1024, "%.*s", (int)(slash - chosen), chosen);
     snprintf(prmFile, 1024, "%s", slash + 1);
 }
 
