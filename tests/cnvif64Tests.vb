@@ -73,17 +73,28 @@ Public Class cnvif64Tests
 
     <Fact>
     Public Sub ConvertsAFolderTreeIntoTheSameSubFolders()
-        Dim src = NewDir("a.mdg", "sub/b.mdg", "sub/deep/c.mdg", "sub/x.dxf"), dst = NewDir()
+        Dim src = NewDir("a.mdg", "sub/b.mdg", "sub/deep/c.mdg", "sub/x.dxf"), dst = NewDir("sub/deep/c.dxf", "sub/deep/c2.dxf")
         Dim f = NewForm(src, dst)
         f.CheckMkDirAuto.Checked = True
         f.ChkRelPath.CheckState = CheckState.Checked
         Assert.Equal(3, f.dumFileList.Items.Count)
-        Ui.Run(Sub() Handle(f, "cnvExec_Click"))
-        Assert.Empty(Ui.Messages)
+        ' c.dxf exists: Yes, then Form3 refuses c2.dxf, which exists in that sub-folder, and 上書き overwrites c.dxf.
+        Ui.Run(Sub() Handle(f, "cnvExec_Click"), DialogResult.Yes,
+               Sub(d)
+                   Dim f3 = DirectCast(d, Form3)
+                   f3.newFileName.Text = "c2.dxf"
+                   f3.BeginInvoke(Sub()
+                                      f3.Command1.PerformClick()
+                                      f3.Command2.PerformClick()
+                                  End Sub)
+               End Sub)
+        Assert.Equal(2, Ui.Messages.Count)
+        Assert.Contains("c2.dxf は存在します。", Ui.Messages(1))
+        Assert.Equal("drawing sub/deep/c2.dxf", File.ReadAllText(Path.Combine(dst, "sub/deep/c2.dxf")))
         For Each name In {"a.dxf", "sub/b.dxf", "sub/deep/c.dxf"}
-            Assert.True(File.Exists(Path.Combine(dst, name)), name)
+            Assert.StartsWith("converted from", File.ReadAllText(Path.Combine(dst, name)))
         Next
-        Assert.Equal(3, Directory.GetFiles(dst, "*", SearchOption.AllDirectories).Length)
+        Assert.Equal(4, Directory.GetFiles(dst, "*", SearchOption.AllDirectories).Length)
     End Sub
 
     <Fact>

@@ -219,6 +219,8 @@ Partial Friend Class Form1
         Else
             img = 0
         End If
+        ' Form3 checks a new name in Module1.dstPath, so it names this output folder in the folder-tree mode too.
+        dstPath = strDstPath
         On Error GoTo ErrBranch
         ' Combo1 index 3 is PIW → MDG; the DXF parameters are not loaded for it.
         If Combo1.SelectedIndex <> 3 Then
