@@ -46,13 +46,18 @@ Public Class cnvif64Tests
     <Fact>
     Public Sub TheProgramEndsAtTheProtector()
         Dim exe = Path.Combine(Path.GetDirectoryName(GetType(cnvif64Tests).Assembly.Location), "..", "cnvif64", "cnvif64.exe")
-        Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         psi.EnvironmentVariables("MDRAF_PIDFILE") = Path.Combine(home, "no-host.pid")
         Using p = Process.Start(psi)
+            Dim output = p.StandardOutput.ReadToEndAsync(), errors = p.StandardError.ReadToEndAsync()
             Dim ended = p.WaitForExit(30000)
             If Not ended Then p.Kill()
+            ' The refusal ends it silently (End): no window holds it open, and no exception (which Mono
+            ' prints before closing the form) came first.
             Assert.True(ended)
+            Assert.Equal(0, p.ExitCode)
+            Assert.DoesNotContain("Exception", output.Result & errors.Result)
         End Using
     End Sub
 
