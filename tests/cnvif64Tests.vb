@@ -1,5 +1,5 @@
 ' 002_cnvif64: the batch converter. Its start ends at the protector (as it must), so the tests build
-' Form1 without showing it (Load and its gate do not run), set what Load sets after the gate, and drive
+' Form1 without running its Load (and its gate): not shown, or shown with Load left out; set what Load sets after the gate, and drive
 ' the form's own handlers.
 Imports System.Reflection
 Imports cnvif64
@@ -46,13 +46,18 @@ Public Class cnvif64Tests
     <Fact>
     Public Sub TheProgramEndsAtTheProtector()
         Dim exe = Path.Combine(Path.GetDirectoryName(GetType(cnvif64Tests).Assembly.Location), "..", "cnvif64", "cnvif64.exe")
-        Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         psi.EnvironmentVariables("MDRAF_PIDFILE") = Path.Combine(home, "no-host.pid")
         Using p = Process.Start(psi)
+            Dim output = p.StandardOutput.ReadToEndAsync(), errors = p.StandardError.ReadToEndAsync()
             Dim ended = p.WaitForExit(30000)
             If Not ended Then p.Kill()
+            ' The refusal ends it silently (End): no window holds it open, and no exception (which Mono
+            ' prints before closing the form) came first.
             Assert.True(ended)
+            Assert.Equal(0, p.ExitCode)
+            Assert.DoesNotContain("Exception", output.Result & errors.Result)
         End Using
     End Sub
 
@@ -73,17 +78,28 @@ Public Class cnvif64Tests
 
     <Fact>
     Public Sub ConvertsAFolderTreeIntoTheSameSubFolders()
-        Dim src = NewDir("a.mdg", "sub/b.mdg", "sub/deep/c.mdg", "sub/x.dxf"), dst = NewDir()
+        Dim src = NewDir("a.mdg", "sub/b.mdg", "sub/deep/c.mdg", "sub/x.dxf"), dst = NewDir("sub/deep/c.dxf", "sub/deep/c2.dxf")
         Dim f = NewForm(src, dst)
         f.CheckMkDirAuto.Checked = True
         f.ChkRelPath.CheckState = CheckState.Checked
         Assert.Equal(3, f.dumFileList.Items.Count)
-        Ui.Run(Sub() Handle(f, "cnvExec_Click"))
-        Assert.Empty(Ui.Messages)
+        ' c.dxf exists: Yes, then Form3 refuses c2.dxf, which exists in that sub-folder, and 上書き overwrites c.dxf.
+        Ui.Run(Sub() Handle(f, "cnvExec_Click"), DialogResult.Yes,
+               Sub(d)
+                   Dim f3 = DirectCast(d, Form3)
+                   f3.newFileName.Text = "c2.dxf"
+                   f3.BeginInvoke(Sub()
+                                      f3.Command1.PerformClick()
+                                      f3.Command2.PerformClick()
+                                  End Sub)
+               End Sub)
+        Assert.Equal(2, Ui.Messages.Count)
+        Assert.Contains("c2.dxf は存在します。", Ui.Messages(1))
+        Assert.Equal("drawing sub/deep/c2.dxf", File.ReadAllText(Path.Combine(dst, "sub/deep/c2.dxf")))
         For Each name In {"a.dxf", "sub/b.dxf", "sub/deep/c.dxf"}
-            Assert.True(File.Exists(Path.Combine(dst, name)), name)
+            Assert.StartsWith("converted from", File.ReadAllText(Path.Combine(dst, name)))
         Next
-        Assert.Equal(3, Directory.GetFiles(dst, "*", SearchOption.AllDirectories).Length)
+        Assert.Equal(4, Directory.GetFiles(dst, "*", SearchOption.AllDirectories).Length)
     End Sub
 
     <Fact>
@@ -111,6 +127,27 @@ Public Class cnvif64Tests
         Assert.Contains("a.dxf は存在します。", Ui.Messages(0))
         Assert.Equal("drawing a.dxf", File.ReadAllText(Path.Combine(dst, "a.dxf")))
         Assert.StartsWith("converted from", File.ReadAllText(Path.Combine(dst, "a2.dxf")))
+    End Sub
+
+    <Fact>
+    Public Sub EverySelectedFileWithAnExistingOutputIsAskedAboutAndConverted()
+        Dim src = NewDir("a.mdg", "b.mdg", "c.mdg"), dst = NewDir("a.dxf", "b.dxf")
+        Dim f = NewForm(src, dst)
+        ' Shown, as its user sees it (without its Load, which ends at the protector): dialogs then disable it.
+        RemoveHandler f.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), f, "Form1_Load"), EventHandler)
+        f.Show()
+        f.srcFileList.SetSelected(0, True)
+        f.srcFileList.SetSelected(1, True)
+        Ui.Run(Sub() Handle(f, "cnvExec_Click"), DialogResult.Yes,
+               Sub(d)
+                   Dim f3 = DirectCast(d, Form3)
+                   f3.newFileName.Text = Path.GetFileNameWithoutExtension(Module1.srcFile) & "2.dxf"
+                   f3.BeginInvoke(Sub() f3.Command1.PerformClick())
+               End Sub)
+        cnvif64.My.MyProject.Forms.Form3 = Nothing  ' disposed while Form1, its owner, stands; then Form1 too
+        cnvif64.My.MyProject.Forms.Form1 = Nothing
+        Assert.Equal(2, Ui.Messages.Count)
+        Assert.Equal({"a.dxf", "a2.dxf", "b.dxf", "b2.dxf"}, Directory.GetFiles(dst).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
     End Sub
 
     <Fact>
@@ -189,13 +226,18 @@ Public Class cnvif64Tests
     End Sub
 
     <Fact>
-    Public Sub TheParameterDialogChoiceBecomesTheParameterFile()
+    Public Sub TheParameterDialogChoiceIsLoadedByTheNextConversion()
         Dim prm = NewDir("mine.pry")
-        Dim f = NewForm(NewDir(), NewDir())
-        SetDXFParam(prm & "\mine.pry")
+        Dim f = NewForm(NewDir("a.mdg"), NewDir())
+        Environment.SetEnvironmentVariable("MDRAF_DXFPARAM", prm & "\mine.pry")
         Handle(f, "dxfParam_Click")
+        Environment.SetEnvironmentVariable("MDRAF_DXFPARAM", Nothing)
         Assert.Equal("mine.pry", f.dispPrmName.Text)
-        Assert.True(File.Exists(Module1.dxfParamPath & Module1.dxfParamFile))
+        Handle(f, "CmdFlAll_Click")
+        Ui.Run(Sub() Handle(f, "cnvExec_Click"))
+        Handle(f, "dxfParam_Click")  ' opened again without a choice, the dialog names the file in use
+        Assert.Equal(prm & "\", Module1.dxfParamPath)
+        Assert.Equal("mine.pry", Module1.dxfParamFile)
     End Sub
 
 End Class
