@@ -16,6 +16,18 @@ Public Class cnvif64Tests
         Return d
     End Function
 
+    ''' <summary>Answers Form3: types the new name, clicks 了解, then 上書き (which ends it) where 了解 was refused.</summary>
+    Private Shared Function Form3Answer(name As Func(Of String), Optional thenOverwrite As Boolean = False) As Action(Of Form)
+        Return Sub(d)
+                   Dim f3 = DirectCast(d, Form3)
+                   f3.newFileName.Text = name()
+                   f3.BeginInvoke(Sub()
+                                      f3.Command1.PerformClick()
+                                      If thenOverwrite Then f3.Command2.PerformClick()
+                                  End Sub)
+               End Sub
+    End Function
+
     ''' <summary>The default Form1, set up as Load leaves it after the gate: source and output folders,
     ''' MDG to DXF, the host object, the home folder that holds convert.log.</summary>
     Private Function NewForm(src As String, dst As String) As Form1
@@ -85,14 +97,7 @@ Public Class cnvif64Tests
         Assert.Equal(3, f.dumFileList.Items.Count)
         ' c.dxf exists: Yes, then Form3 refuses c2.dxf, which exists in that sub-folder, and 上書き overwrites c.dxf.
         Ui.Run(Sub() Handle(f, "cnvExec_Click"), DialogResult.Yes,
-               Sub(d)
-                   Dim f3 = DirectCast(d, Form3)
-                   f3.newFileName.Text = "c2.dxf"
-                   f3.BeginInvoke(Sub()
-                                      f3.Command1.PerformClick()
-                                      f3.Command2.PerformClick()
-                                  End Sub)
-               End Sub)
+               Form3Answer(Function() "c2.dxf", True))
         Assert.Equal(2, Ui.Messages.Count)
         Assert.Contains("c2.dxf は存在します。", Ui.Messages(1))
         Assert.Equal("drawing sub/deep/c2.dxf", File.ReadAllText(Path.Combine(dst, "sub/deep/c2.dxf")))
@@ -118,11 +123,7 @@ Public Class cnvif64Tests
         Dim f = NewForm(src, dst)
         Handle(f, "CmdFlAll_Click")
         Ui.Run(Sub() Handle(f, "cnvExec_Click"), DialogResult.Yes,
-               Sub(d)
-                   Dim f3 = DirectCast(d, Form3)
-                   f3.newFileName.Text = "a2.dxf"
-                   f3.BeginInvoke(Sub() f3.Command1.PerformClick())
-               End Sub)
+               Form3Answer(Function() "a2.dxf"))
         Assert.Single(Ui.Messages)
         Assert.Contains("a.dxf は存在します。", Ui.Messages(0))
         Assert.Equal("drawing a.dxf", File.ReadAllText(Path.Combine(dst, "a.dxf")))
@@ -139,11 +140,7 @@ Public Class cnvif64Tests
         f.srcFileList.SetSelected(0, True)
         f.srcFileList.SetSelected(1, True)
         Ui.Run(Sub() Handle(f, "cnvExec_Click"), DialogResult.Yes,
-               Sub(d)
-                   Dim f3 = DirectCast(d, Form3)
-                   f3.newFileName.Text = Path.GetFileNameWithoutExtension(Module1.srcFile) & "2.dxf"
-                   f3.BeginInvoke(Sub() f3.Command1.PerformClick())
-               End Sub)
+               Form3Answer(Function() Path.GetFileNameWithoutExtension(Module1.srcFile) & "2.dxf"))
         cnvif64.My.MyProject.Forms.Form3 = Nothing  ' disposed while Form1, its owner, stands; then Form1 too
         cnvif64.My.MyProject.Forms.Form1 = Nothing
         Assert.Equal(2, Ui.Messages.Count)
@@ -159,14 +156,7 @@ Public Class cnvif64Tests
         Module1.dstLayName = "_Model.mdg"
         Module1.srcFile = "plan.dxf"
         Ui.Run(Sub() dispChildForm(2), DialogResult.OK,
-               Sub(d)
-                   Dim f3 = DirectCast(d, Form3)
-                   f3.newFileName.Text = "new"
-                   f3.BeginInvoke(Sub()
-                                      f3.Command1.PerformClick()
-                                      f3.Command2.PerformClick()
-                                  End Sub)
-               End Sub)
+               Form3Answer(Function() "new", True))
         Assert.Single(Ui.Messages)
         Assert.Contains("new_Model.mdg は存在します。", Ui.Messages(0))
         Assert.Equal("plan", Module1.dstFile)
