@@ -360,7 +360,7 @@ namespace SpiritExec
             {
                 // When this run did not create the object, the code attaches to the already
                 // running instance instead.
-                objMDrafWin = Interaction.GetObject("", "MDrafWin.Application");
+                objMDrafWin = Interaction.GetObject(null, "MDrafWin.Application");
             }
 
             if (objMDrafWin == null)
