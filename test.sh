@@ -9,7 +9,7 @@ flock 9
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe
 export HOME=$(mktemp -d) MONO_IOMAP=all MONO_REGISTRY_PATH=$HOME/hklm MDRAF_PIDFILE=$HOME/MDrafSpr64.pid
 run=(timeout 1500 mono "$runner" out/Tests/Tests.dll -parallel none -noshadow "$@")
-[ -z "$DISPLAY" ] && run=(xvfb-run -a -s "-screen 0 1280x1024x24" "${run[@]}")
+[ -z "$DISPLAY" ] && run=(xvfb-run -a -s "-noreset -screen 0 1280x1024x24" "${run[@]}")
 set +e
 "${run[@]}" | tee "$HOME/test.log"
 rc=${PIPESTATUS[0]}
