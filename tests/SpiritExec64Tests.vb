@@ -32,7 +32,7 @@ Public Class SpiritExec64Tests
         Public Sub Start(proj As String, exe As String, args As String, Optional registry As String = Nothing, Optional aloneThen As String = Nothing)
             Dim root = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", ".."))
             Dim monoArgs = "--trace=M:Microsoft.VisualBasic.Interaction:MsgBox,M:Microsoft.VisualBasic.Interaction:CreateObject," &
-                           "M:System.Windows.Forms.MessageBox:Show """ & Path.Combine(root, "out", proj, exe) & """ " & args
+                           "M:SpiritExec64.GetObjectStandIn:GetObject,M:System.Windows.Forms.MessageBox:Show """ & Path.Combine(root, "out", proj, exe) & """ " & args
             Dim si As New ProcessStartInfo("mono", monoArgs) With {
                 .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
             If aloneThen IsNot Nothing Then
@@ -126,8 +126,9 @@ Public Class SpiritExec64Tests
         Try
             Assert.NotEqual(0, host.HostPid())
             r.Start("SpiritExec64", "SpiritExec64.exe", f)
-            r.WaitFor()
+            Dim out = r.WaitFor()
             Assert.Equal(0, r.P.ExitCode)
+            Assert.Contains("GetObjectStandIn:GetObject (string,string)((nil),", out)    ' attached to, with no path
             Assert.Contains("OpenFile(""" & f & """) = True", r.Log)
             Assert.False(File.Exists(r.PidFile))          ' no second host started
         Finally

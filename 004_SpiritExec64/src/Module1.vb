@@ -145,7 +145,7 @@ Module Module1
         MyDir = Command()
 
         If SpObj Is Nothing Then
-            SpObj = GetObject("", "MDrafWin.Application")
+            SpObj = GetObject(, "MDrafWin.Application")
         End If
         If (SpObj Is Nothing) Then
             MsgBox("Spiritを起動できません。４")
