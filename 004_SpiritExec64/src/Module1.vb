@@ -123,8 +123,6 @@ Module Module1
                         MessageBox.Show("M-Draf Spirit が見つかりません。終了します。", "起動エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End
                     End If
-                    Dim s As String
-                    s = fName
                     ' Style 2 starts the window minimized with focus.
                     Call Shell(fName, 2)
                     ' Gives the started application time to come up before GetObject attaches to
