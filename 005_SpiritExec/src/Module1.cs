@@ -125,7 +125,7 @@ namespace SpiritExec
 
             // for double running prevention
             int nums = 0, cnts, s_time;
-            object objRandom;
+            Random objRandom;
             Process[] plist;
 
             // Each copy waits a random 0–999 ms, up to three times, and stops as soon as the
@@ -136,7 +136,7 @@ namespace SpiritExec
             j = 0;
             objRandom = new Random();
             s_time = 0;
-            s_time = ((Random)objRandom).Next(1000);
+            s_time = objRandom.Next(1000);
             while (x > 1 & j < 3)
             {
                 Thread.Sleep(s_time);
