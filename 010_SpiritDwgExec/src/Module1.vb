@@ -50,7 +50,6 @@ Friend Module Module1
     End Function
     Public Sub Main()
         Dim dwret As Integer
-        Dim strbuf As String
         Dim Command_Spirit As String
         Dim regkey As RegistryKey
         Dim FILE_NAME As String
@@ -94,10 +93,9 @@ Friend Module Module1
             End If
 
             'CADを実行
-            strbuf = "open"
             ' The command line is passed unchanged, so the new CAD opens the file itself and this
             ' program ends.
-            ShellExecute(0, strbuf, FILE_NAME, Command_Spirit, "", SW_SHOW)
+            ShellExecute(0, "open", FILE_NAME, Command_Spirit, "", SW_SHOW)
             Threading.Thread.Sleep(3000)
             End
         End If
