@@ -18,7 +18,7 @@ Public Class SPDataTransTests
         Assert.Equal({Path.Combine(dir, "a.ini")}, files)
     End Sub
 
-    ' Issue 3: a key written through cIniFile (kernel32 profile functions) reads back the same.
+    ' A key written through cIniFile (kernel32 profile functions) reads back the same.
     <Fact>
     Public Sub IniValueWrittenReadsBack()
         Dim ini = NewDir() & "\SPDataTransRegistoryBkup.csu"
