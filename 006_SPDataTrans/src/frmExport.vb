@@ -54,12 +54,10 @@ Public Class frmExport
 
         Dim strBkupFolder As String = TxtOutputFolder.Text & gBkupFolderName
 
-        Dim di As DirectoryInfo
-
         Try
             ' CreateDirectory does nothing if the folder already exists, so exporting again to the
             ' same place is allowed.
-            di = Directory.CreateDirectory(strBkupFolder)
+            Directory.CreateDirectory(strBkupFolder)
         Catch d_Ex As Exception
         End Try
 
@@ -129,7 +127,6 @@ Public Class frmExport
         Dim v_bytes As Byte()
         Dim v_length As Byte()
         Dim t_bytes As Array
-        Dim k_str As String
 
         Dim t_dword As Integer
 
@@ -155,7 +152,6 @@ Public Class frmExport
                 fs.Write(v_length, 0, v_length.Length)
                 fs.Write(v_bytes, 0, v_bytes.Length)
 
-                k_str = ""
                 ' Type tags are 0 for String (UTF-16 bytes), 1 for DWord (4 bytes) and 2 for
                 ' Binary (raw bytes). The reader depends on these numbers and on this order.
                 If vKey.GetValueKind(arrVname) = RegistryValueKind.String Then
