@@ -430,10 +430,8 @@ ErrBranch2:
         '起動用いんたふぇーすへの受渡し文字列を追加
         Application.DoEvents()
         StartUp.cb = Len(StartUp)
-        ' &H41 is STARTF_USESHOWWINDOW (1) plus STARTF_FORCEOFFFEEDBACK (&H40). The value 8 below
-        ' is SW_SHOWNA.
-        StartUp.dwFlags = &H41 ' STARTF_USESHOWWINDOW
-        StartUp.wShowWindow = 8 ' SW_SHOWMINIMIZED = 2, SW_SHOWMINNOACTIVE = 7
+        StartUp.dwFlags = STARTF_USESHOWWINDOW Or STARTF_FORCEOFFFEEDBACK
+        StartUp.wShowWindow = SW_SHOWNA ' SW_SHOWMINIMIZED = 2, SW_SHOWMINNOACTIVE = 7
         strCmdLine = strCmdLine & " " & """" & pHomeDir & """"
         res = CreateProcess(sNULL, strCmdLine, 0, 0, 1, 0, sNULL, sNULL, StartUp, ProssIF)
         ' &HFFFF& is 65,535 ms, so the wait ends after about 65 seconds even if the child is still
