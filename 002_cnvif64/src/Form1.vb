@@ -497,8 +497,7 @@ Cnv_end2:
         If chkDirExist(dirPath) = True Then
             Exit Sub
         End If
-        Dim chkDir As System.IO.DirectoryInfo
-        chkDir = System.IO.Directory.CreateDirectory(dirPath)
+        System.IO.Directory.CreateDirectory(dirPath)
         Exit Sub
 ErrBranch:
         MsgBox("Dir Make Error:" & dirPath)

@@ -273,7 +273,7 @@ Module Module1
     Public Declare Sub GetDxfLayoutName Lib "MDrafCv64" (ByVal nPos As Integer, ByVal layout As String)
 	
 	Public Function GetModulePath() As String
-		GetModulePath = My.Application.Info.DirectoryPath.ToString
+		GetModulePath = My.Application.Info.DirectoryPath
 	End Function
 	
 	''' <summary>
