@@ -430,7 +430,7 @@ ErrBranch2:
         '起動用いんたふぇーすへの受渡し文字列を追加
         Application.DoEvents()
         StartUp.cb = Len(StartUp)
-        StartUp.dwFlags = STARTF_USESHOWWINDOW Or STARTF_FORCEOFFFEEDBACK
+        StartUp.dwFlags = STARTF_USESHOWWINDOW Or STARTF_FORCEONFEEDBACK
         StartUp.wShowWindow = SW_SHOWNA ' SW_SHOWMINIMIZED = 2, SW_SHOWMINNOACTIVE = 7
         strCmdLine = strCmdLine & " " & """" & pHomeDir & """"
         res = CreateProcess(sNULL, strCmdLine, 0, 0, 1, 0, sNULL, sNULL, StartUp, ProssIF)
