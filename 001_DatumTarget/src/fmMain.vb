@@ -628,7 +628,7 @@ Partial Public Class fmMain
         ' 操作禁止
         MdrafEnable(False) ' True:操作可/False:操作禁止
         ' TOP面に持ってくる
-        SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 3)
+        SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOMOVE Or SWP_NOSIZE)
     End Sub
     '------------------------------------------------
     Public Function GET_COLOR2(ByVal C_NO As Integer) As Color
