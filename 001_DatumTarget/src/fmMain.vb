@@ -490,7 +490,7 @@ Partial Public Class fmMain
         length = GetPrivateProfileString("2BAL", "Opt1", "1", val, 255, GetAppFile("DrawEx.ini"))
         ' Only exactly "1" selects 連続値. Any other stored text selects 文字列. Checking a radio button
         ' raises CheckedChanged, which sets the enabled state of cmdSetUp1 and Text1.
-        If val.Substring(0, length).ToString = "1" Then
+        If val.Substring(0, length) = "1" Then
             Option1_0.Checked = True
         Else
             Option1_1.Checked = True
@@ -498,7 +498,7 @@ Partial Public Class fmMain
         ' チェックボタンの位置
         length = GetPrivateProfileString("2BAL", "Opt2", "1", val, 255, GetAppFile("DrawEx.ini"))
         ' Same rule for the lower row. Only "1" selects 連続値.
-        If val.Substring(0, length).ToString = "1" Then
+        If val.Substring(0, length) = "1" Then
             Option2_0.Checked = True
         Else
             Option2_1.Checked = True
@@ -526,7 +526,7 @@ Partial Public Class fmMain
         length = GetPrivateProfileString("2BAL", "ChSymb", "0", val, 255, GetAppFile("DrawEx.ini"))
         ' ChSymb is written as the CheckState number. Only "1" loads as checked, so a stored 2
         ' (indeterminate) comes back unchecked.
-        If val.Substring(0, length).ToString = "1" Then
+        If val.Substring(0, length) = "1" Then
             chkSymbol.Checked = True
         Else
             chkSymbol.Checked = False

@@ -348,7 +348,7 @@ Public Class fmMain
         ' Only "1" selects the sequential-number mode; any other value, including a missing key,
         ' gives text mode. Setting Checked raises CheckedChanged, which applies the matching
         ' enabled state to BText, Label3 and cmdSetUp.
-        If (retStr.Substring(0, cRet).ToString = "1") Then
+        If (retStr.Substring(0, cRet) = "1") Then
             InputMode1.Checked = True
         Else
             InputMode0.Checked = True
@@ -375,7 +375,7 @@ Public Class fmMain
         ' though the designer sets it checked. Only "1" checks it, so a saved "2" for the
         ' indeterminate state loads as unchecked.
         cRet = GetPrivateProfileString("Baloon", "ChSymb", "0", retStr, 255, GetAppFile("DrawEx.ini"))
-        If (retStr.Substring(0, cRet).ToString = "1") Then
+        If (retStr.Substring(0, cRet) = "1") Then
             chkSymbol.Checked = True
         Else
             chkSymbol.Checked = False
