@@ -1505,9 +1505,6 @@ Partial Public Class fmMain
         ' Draw the background.
         e.DrawBackground()
         '
-        ' Get the item.
-        Dim thecombo As ComboBox = sender
-        '
         Dim theRectangle As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
         '
         Select Case e.Index
@@ -1737,7 +1734,6 @@ Partial Public Class fmMain
             Case 16
                 ' The picker item is drawn as text instead of a swatch.
                 Dim fmtFont As Font = New Font("MSゴシック", 8)
-                Dim strmatWork As StringFormat = New StringFormat()
                 Dim str As String = "色選択..."
                 e.Graphics.DrawString(str, fmtFont, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
                 fmtFont.Dispose()
@@ -1778,9 +1774,6 @@ Partial Public Class fmMain
     Private Sub CmbMojiColor_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles CmbMojiColor.DrawItem
         ' Draw the background.
         e.DrawBackground()
-        '
-        ' Get the item.
-        Dim thecombo As ComboBox = sender
         '
         Dim theRectangle As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
 
@@ -2006,7 +1999,6 @@ Partial Public Class fmMain
                 '$000----------------------------------------------------------------------E
             Case 16
                 Dim fmtFont As Font = New Font("MSゴシック", 8)
-                Dim strmatWork As StringFormat = New StringFormat()
                 Dim str As String = "色選択..."
                 e.Graphics.DrawString(str, fmtFont, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
                 fmtFont.Dispose()

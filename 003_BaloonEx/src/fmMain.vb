@@ -1352,7 +1352,6 @@ Public Class fmMain
     ''' </summary>
     Private Sub CmbLineColor_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles CmbLineColor.DrawItem
         e.DrawBackground()
-        Dim cmb As ComboBox = CType(sender, ComboBox)
         Dim rect As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
 
         Select Case e.Index
@@ -1606,7 +1605,6 @@ Public Class fmMain
                 ' Item 16 shows text instead of a swatch, because choosing it opens the picker
                 ' rather than selecting a colour.
                 Dim font As System.Drawing.Font = New Font("MSゴシック", 8)
-                Dim sf As StringFormat = New StringFormat()
                 Dim Str As String
                 Str = "色選択..."
                 e.Graphics.DrawString(Str, font, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
@@ -1649,7 +1647,6 @@ Public Class fmMain
     ''' </summary>
     Private Sub CmbMojiColor_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles CmbMojiColor.DrawItem
         e.DrawBackground()
-        Dim cmb As ComboBox = CType(sender, ComboBox)
         Dim rect As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
 
         Select Case e.Index
@@ -1895,7 +1892,6 @@ Public Class fmMain
                 stBrush.Dispose()
             Case 16
                 Dim font As System.Drawing.Font = New Font("MSゴシック", 8)
-                Dim sf As StringFormat = New StringFormat()
                 Dim Str As String
                 Str = "色選択..."
                 e.Graphics.DrawString(Str, font, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
