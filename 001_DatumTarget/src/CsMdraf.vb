@@ -81,8 +81,8 @@ Public Class CsMdraf
         AppObj = Nothing
     End Sub
     Public Function Serch() As Boolean
-        Dim hwnd As Integer, Sbuffer As String '宣言
-        hwnd = 0 : Sbuffer = ""    '初期化
+        Dim hwnd As Integer '宣言
+        hwnd = 0    '初期化
         ' Each call looks for the main class first, then the OLE class. True if either window
         ' exists.
         hwnd = FindWindow(MDRAFCLASS, vbNullString)  'タイトルを検索
@@ -99,9 +99,9 @@ Public Class CsMdraf
         End If
     End Function
     Public Function Child(ByVal mHwnd As Integer) As Boolean
-        Dim hwnd As Integer, Sbuffer As String '宣言
+        Dim hwnd As Integer '宣言
         Dim Ret As Integer
-        hwnd = 0 : Sbuffer = ""    '初期化
+        hwnd = 0    '初期化
         hwnd = FindWindow(MDRAFCLASS, vbNullString)  'タイトルを検索
         If hwnd = 0 Then '見つかってない？
             'MdrafClass2を検索しますか？
