@@ -490,7 +490,7 @@ Partial Public Class fmMain
         length = GetPrivateProfileString("2BAL", "Opt1", "1", val, 255, GetAppFile("DrawEx.ini"))
         ' Only exactly "1" selects 連続値. Any other stored text selects 文字列. Checking a radio button
         ' raises CheckedChanged, which sets the enabled state of cmdSetUp1 and Text1.
-        If val.Substring(0, length).ToString = "1" Then
+        If val.Substring(0, length) = "1" Then
             Option1_0.Checked = True
         Else
             Option1_1.Checked = True
@@ -498,7 +498,7 @@ Partial Public Class fmMain
         ' チェックボタンの位置
         length = GetPrivateProfileString("2BAL", "Opt2", "1", val, 255, GetAppFile("DrawEx.ini"))
         ' Same rule for the lower row. Only "1" selects 連続値.
-        If val.Substring(0, length).ToString = "1" Then
+        If val.Substring(0, length) = "1" Then
             Option2_0.Checked = True
         Else
             Option2_1.Checked = True
@@ -526,7 +526,7 @@ Partial Public Class fmMain
         length = GetPrivateProfileString("2BAL", "ChSymb", "0", val, 255, GetAppFile("DrawEx.ini"))
         ' ChSymb is written as the CheckState number. Only "1" loads as checked, so a stored 2
         ' (indeterminate) comes back unchecked.
-        If val.Substring(0, length).ToString = "1" Then
+        If val.Substring(0, length) = "1" Then
             chkSymbol.Checked = True
         Else
             chkSymbol.Checked = False
@@ -628,7 +628,7 @@ Partial Public Class fmMain
         ' 操作禁止
         MdrafEnable(False) ' True:操作可/False:操作禁止
         ' TOP面に持ってくる
-        SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 3)
+        SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOMOVE Or SWP_NOSIZE)
     End Sub
     '------------------------------------------------
     Public Function GET_COLOR2(ByVal C_NO As Integer) As Color
@@ -1505,9 +1505,6 @@ Partial Public Class fmMain
         ' Draw the background.
         e.DrawBackground()
         '
-        ' Get the item.
-        Dim thecombo As ComboBox = sender
-        '
         Dim theRectangle As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
         '
         Select Case e.Index
@@ -1737,7 +1734,6 @@ Partial Public Class fmMain
             Case 16
                 ' The picker item is drawn as text instead of a swatch.
                 Dim fmtFont As Font = New Font("MSゴシック", 8)
-                Dim strmatWork As StringFormat = New StringFormat()
                 Dim str As String = "色選択..."
                 e.Graphics.DrawString(str, fmtFont, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
                 fmtFont.Dispose()
@@ -1778,9 +1774,6 @@ Partial Public Class fmMain
     Private Sub CmbMojiColor_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles CmbMojiColor.DrawItem
         ' Draw the background.
         e.DrawBackground()
-        '
-        ' Get the item.
-        Dim thecombo As ComboBox = sender
         '
         Dim theRectangle As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
 
@@ -2006,7 +1999,6 @@ Partial Public Class fmMain
                 '$000----------------------------------------------------------------------E
             Case 16
                 Dim fmtFont As Font = New Font("MSゴシック", 8)
-                Dim strmatWork As StringFormat = New StringFormat()
                 Dim str As String = "色選択..."
                 e.Graphics.DrawString(str, fmtFont, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
                 fmtFont.Dispose()

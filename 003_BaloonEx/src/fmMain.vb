@@ -348,7 +348,7 @@ Public Class fmMain
         ' Only "1" selects the sequential-number mode; any other value, including a missing key,
         ' gives text mode. Setting Checked raises CheckedChanged, which applies the matching
         ' enabled state to BText, Label3 and cmdSetUp.
-        If (retStr.Substring(0, cRet).ToString = "1") Then
+        If (retStr.Substring(0, cRet) = "1") Then
             InputMode1.Checked = True
         Else
             InputMode0.Checked = True
@@ -375,7 +375,7 @@ Public Class fmMain
         ' though the designer sets it checked. Only "1" checks it, so a saved "2" for the
         ' indeterminate state loads as unchecked.
         cRet = GetPrivateProfileString("Baloon", "ChSymb", "0", retStr, 255, GetAppFile("DrawEx.ini"))
-        If (retStr.Substring(0, cRet).ToString = "1") Then
+        If (retStr.Substring(0, cRet) = "1") Then
             chkSymbol.Checked = True
         Else
             chkSymbol.Checked = False
@@ -1352,7 +1352,6 @@ Public Class fmMain
     ''' </summary>
     Private Sub CmbLineColor_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles CmbLineColor.DrawItem
         e.DrawBackground()
-        Dim cmb As ComboBox = CType(sender, ComboBox)
         Dim rect As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
 
         Select Case e.Index
@@ -1606,7 +1605,6 @@ Public Class fmMain
                 ' Item 16 shows text instead of a swatch, because choosing it opens the picker
                 ' rather than selecting a colour.
                 Dim font As System.Drawing.Font = New Font("MSゴシック", 8)
-                Dim sf As StringFormat = New StringFormat()
                 Dim Str As String
                 Str = "色選択..."
                 e.Graphics.DrawString(Str, font, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
@@ -1649,7 +1647,6 @@ Public Class fmMain
     ''' </summary>
     Private Sub CmbMojiColor_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles CmbMojiColor.DrawItem
         e.DrawBackground()
-        Dim cmb As ComboBox = CType(sender, ComboBox)
         Dim rect As New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.Width - 10, 8)
 
         Select Case e.Index
@@ -1895,7 +1892,6 @@ Public Class fmMain
                 stBrush.Dispose()
             Case 16
                 Dim font As System.Drawing.Font = New Font("MSゴシック", 8)
-                Dim sf As StringFormat = New StringFormat()
                 Dim Str As String
                 Str = "色選択..."
                 e.Graphics.DrawString(Str, font, Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1)
