@@ -1580,8 +1580,8 @@ Public Class mCalCrs
         arc8(3).m_vtc.X = -a8L.m_vtc.X
         arc8(3).m_vtc.Y = a8L.m_vtc.Y
         arc8(3).m_dR = a8L.m_dR
-        arc8(3).theta1 = (3.141592653589793 - a8L.theta2)
-        arc8(3).theta2 = (3.141592653589793 - a8L.theta1)
+        arc8(3).theta1 = (PI - a8L.theta2)
+        arc8(3).theta2 = (PI - a8L.theta1)
         arc8(5).m_vt0.X = -a8L.m_vt0.X
         arc8(5).m_vt0.Y = -a8L.m_vt0.Y
         arc8(5).m_vt1.X = -a8L.m_vt1.X
@@ -1589,8 +1589,8 @@ Public Class mCalCrs
         arc8(5).m_vtc.X = -a8L.m_vtc.X
         arc8(5).m_vtc.Y = -a8L.m_vtc.Y
         arc8(5).m_dR = a8L.m_dR
-        arc8(5).theta1 = (3.141592653589793 + a8L.theta1)
-        arc8(5).theta2 = (3.141592653589793 + a8L.theta2)
+        arc8(5).theta1 = (PI + a8L.theta1)
+        arc8(5).theta2 = (PI + a8L.theta2)
 
         arc8(7).m_vt0.X = a8L.m_vt1.X
         arc8(7).m_vt0.Y = -a8L.m_vt1.Y
@@ -1911,15 +1911,15 @@ BPllCTS:
     Friend Sub veRotCheck(ByRef pdRt As Double)
         Do
             If (pdRt > PID2) And (pdRt <= 4.71238898038469) Then
-                pdRt = pdRt - 3.141592653589793
+                pdRt = pdRt - PI
             ElseIf pdRt > 4.71238898038469 Then
                 pdRt = pdRt - PIM2
-            ElseIf (pdRt >= -4.71238898038469) And (pdRt < -1.5707963267948966) Then
-                pdRt = pdRt + 3.141592653589793
+            ElseIf (pdRt >= -4.71238898038469) And (pdRt < -PID2) Then
+                pdRt = pdRt + PI
             ElseIf pdRt < -4.71238898038469 Then
                 pdRt = pdRt + PIM2
             End If
-        Loop Until (pdRt >= -1.5707963267948966) And (pdRt <= PID2)
+        Loop Until (pdRt >= -PID2) And (pdRt <= PID2)
     End Sub
 
     '/* −−−−−−−−−−−−−−− 　円とベツレル弧との交点群を求める − − − − - */
