@@ -826,16 +826,16 @@ Public Class mCalTgn
 
 
 	Friend Function kCalcCommonPt(ByVal pcEnt0 As CMxEnt, ByVal pcEnt1 As CMxEnt, ByVal pHit() As Vector) As Boolean
-		Dim axay, cxdx, pLaxi, pLdeg As Double
-		Dim diame(2), radia(2), angle(2) As Double
+		Dim axay, cxdx, sine, cosin As Double
+		Dim elli_a(2), elli_b(2), angle(2) As Double
 		Dim center(2), hangou(2), rouku(2), vtt, pHit1(2) As Vector
 		Dim lp As Integer
 
-		_kGetElpsData(pcEnt0, center(0), hangou(0), rouku(0), diame(0), radia(0), angle(0))
-		_kGetElpsData(pcEnt1, center(1), hangou(1), rouku(1), diame(1), radia(1), angle(1))
+		_kGetElpsData(pcEnt0, center(0), hangou(0), rouku(0), elli_a(0), elli_b(0), angle(0))
+		_kGetElpsData(pcEnt1, center(1), hangou(1), rouku(1), elli_a(1), elli_b(1), angle(1))
 
 		' Two concentric circles share no point.
-		If ((Math.Abs(diame(0) - radia(0)) < NERZERO6) And (Math.Abs(diame(1) - radia(1)) < NERZERO6)) Then
+		If ((Math.Abs(elli_a(0) - elli_b(0)) < NERZERO6) And (Math.Abs(elli_a(1) - elli_b(1)) < NERZERO6)) Then
 			If (Math.Abs(center(0).X - center(1).X) < NERZERO6) And (Math.Abs(center(0).Y - center(1).Y) < NERZERO6) Then
 				kCalcCommonPt = False
 				Exit Function
@@ -848,30 +848,30 @@ Public Class mCalTgn
 		' If both nearest points coincide, the entities touch there, and the touching point is
 		' worked out in pcEnt0's frame.
 		If (Math.Abs(pHit1(0).X - pHit1(1).X) < NERZERO6) And (Math.Abs(pHit1(0).Y - pHit1(1).Y) < NERZERO6) Then
-			pLaxi = Math.Sin(angle(0))
-			pLdeg = Math.Cos(angle(0))
-			kVecCalcEarcAxisRot(pHit1(0), vtt, center(0), pLaxi, pLdeg)
+			sine = Math.Sin(angle(0))
+			cosin = Math.Cos(angle(0))
+			kVecCalcEarcAxisRot(pHit1(0), vtt, center(0), sine, cosin)
 			pHit1(0).X = vtt.X
 			pHit1(0).Y = vtt.Y
-			kVecCalcTouchOval(vtt, pHit1(1), diame(0), radia(0))
+			kVecCalcTouchOval(vtt, pHit1(1), elli_a(0), elli_b(0))
 			For lp = 0 To 1
-				kVecCalcEarcAxisOrg(pHit1(lp), pHit(lp), center(0), pLaxi, pLdeg)
+				kVecCalcEarcAxisOrg(pHit1(lp), pHit(lp), center(0), sine, cosin)
 			Next lp
 			kCalcCommonPt = True
 			Exit Function
 		End If
 		For lp = 0 To 1
-			pLaxi = Math.Sin(angle(lp))
-			pLdeg = Math.Cos(angle(lp))
-			kVecCalcEarcAxisRot(pHit1(lp), vtt, center(lp), pLaxi, pLdeg)
-			' cxdx = b²x² + a²y² - a²b² (a = diame, b = radia), which is zero when the point lies
+			sine = Math.Sin(angle(lp))
+			cosin = Math.Cos(angle(lp))
+			kVecCalcEarcAxisRot(pHit1(lp), vtt, center(lp), sine, cosin)
+			' cxdx = b²x² + a²y² - a²b² (a = elli_a, b = elli_b), which is zero when the point lies
 			' on ellipse lp. Example: a=2, b=1, point (2,0) gives 4 + 0 - 4 = 0. The NERZERO6 test
 			' is on this scaled value, so the tolerance in x²/a² + y²/b² shrinks as a²b² grows.
-			cxdx = radia(lp) * radia(lp) * vtt.X * vtt.X + diame(lp) * diame(lp) * vtt.Y * vtt.Y - diame(lp) * diame(lp) * radia(lp) * radia(lp)
+			cxdx = elli_b(lp) * elli_b(lp) * vtt.X * vtt.X + elli_a(lp) * elli_a(lp) * vtt.Y * vtt.Y - elli_a(lp) * elli_a(lp) * elli_b(lp) * elli_b(lp)
 			If (Math.Abs(cxdx) < NERZERO6) Then
-				kVecCalcTouchOval(vtt, pHit1(lp), diame(lp), radia(lp))
-				kVecCalcEarcAxisOrg(vtt, pHit(0), center(lp), pLaxi, pLdeg)
-				kVecCalcEarcAxisOrg(pHit1(lp), pHit(1), center(lp), pLaxi, pLdeg)
+				kVecCalcTouchOval(vtt, pHit1(lp), elli_a(lp), elli_b(lp))
+				kVecCalcEarcAxisOrg(vtt, pHit(0), center(lp), sine, cosin)
+				kVecCalcEarcAxisOrg(pHit1(lp), pHit(1), center(lp), sine, cosin)
 				kCalcCommonPt = True
 				Exit Function
 			End If
