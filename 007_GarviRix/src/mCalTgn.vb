@@ -284,7 +284,7 @@ Public Class mCalTgn
 		Dim new_point, new_point1 As Vector
 		Dim last_control_point(1) As Vector
 		Dim dirx, diry As Double
-		Dim elli_rotm, elli_rotp As Double
+		Dim dist0, dist1 As Double
 		Dim ent_point(1) As Vector
 		'//////////////////////////////////////////////////////////
 		control_point(0) = vt0
@@ -300,8 +300,8 @@ Public Class mCalTgn
 			Else
 				pcEnt = pcEnt1
 			End If
-			chg1 = kVecCalcDistNear(pcEnt, line_point(n), control_point(n), new_point, elli_rotm)
-			chg2 = kVecCalcDistFar(pcEnt, line_point(n), control_point(n), new_point1, elli_rotp)
+			chg1 = kVecCalcDistNear(pcEnt, line_point(n), control_point(n), new_point, dist0)
+			chg2 = kVecCalcDistFar(pcEnt, line_point(n), control_point(n), new_point1, dist1)
 			If chg1 < chg2 Then
 				control_point(n) = new_point
 				fl(n) = 0
