@@ -1042,12 +1042,12 @@ Public Class mCalTgn
 
 	Friend Function circ2TRcarCar(ByVal car1 As CMxEnt, ByVal car2 As CMxEnt, ByVal hit1 As Vector, ByVal hit2 As Vector, ByVal r As Double, ByRef cp As Vector) As Boolean
 
-		Dim plpx, plpy, prpx, prpy As Integer
+		Dim nstart, i, j, k As Integer
 		Dim ans As Double
-		Dim colangc(2), ratio(2), bigrm(2) As Double
-		Dim crosspp(2), carc3(2), center(2), whether(2) As Vector
+		Dim side(2), ratio(2), bigrm(2) As Double
+		Dim crosspp(2), carc3(2), center(2), start_cp(2) As Vector
 		Dim control_pt(2), vtt As Vector
-		Dim cwet As Integer = 0, ncross As Integer
+		Dim ncand As Integer = 0, ncross As Integer
 
 		'------------------------------------------------------------------
 		'Prepar the preliminary information
@@ -1067,64 +1067,64 @@ Public Class mCalTgn
 		End If
 		control_pt(0) = hit1
 		control_pt(1) = hit2
-		If (_kCalcCirc2PR(hit1, hit2, r, whether(0)) = False) Or (_kCalcCirc2PR(hit2, hit1, r, whether(1)) = False) Then
-			whether(0) = _kVecCalcAddVec(hit1, hit2)
-			whether(0) = _kVecCalcMulVec(0.5, whether(0))
-			plpx = 1
+		If (_kCalcCirc2PR(hit1, hit2, r, start_cp(0)) = False) Or (_kCalcCirc2PR(hit2, hit1, r, start_cp(1)) = False) Then
+			start_cp(0) = _kVecCalcAddVec(hit1, hit2)
+			start_cp(0) = _kVecCalcMulVec(0.5, start_cp(0))
+			nstart = 1
 		Else
-			plpx = 2
+			nstart = 2
 		End If
 
 		'-----------------------------------------------------------------
 		' Process for getting center pt by the tangent 1 point method and
 		' also count the items which is located in the figureground.
-		For plpy = 0 To (plpx - 1)
-			For prpx = 0 To 1
-				vtt = _kVecCalcSubVec(center(prpx), whether(plpy))
+		For i = 0 To (nstart - 1)
+			For j = 0 To 1
+				vtt = _kVecCalcSubVec(center(j), start_cp(i))
 				ans = _hypot(vtt.X, vtt.Y)
 				' -1 means the circle touches from inside (|R - r|) and +1 from outside (R + r).
 				' +1 is set only when the start centre lies outside the circle and the near result
 				' wins. And does not short-circuit, so both distance calls always run.
-				colangc(prpx) = -1.0
+				side(j) = -1.0
 				Dim pcEnt As CMxEnt
-				If prpx = 0 Then
+				If j = 0 Then
 					pcEnt = car1
 				Else
 					pcEnt = car2
 				End If
-				If ((ans > bigrm(prpx)) And (kVecCalcDistNear(pcEnt, whether(plpy), control_pt(prpx), crosspp(0), ratio(0)) < kVecCalcDistFar(pcEnt, whether(plpy), control_pt(prpx), crosspp(1), ratio(1)))) Then colangc(prpx) = 1.0
-			Next prpx
+				If ((ans > bigrm(j)) And (kVecCalcDistNear(pcEnt, start_cp(i), control_pt(j), crosspp(0), ratio(0)) < kVecCalcDistFar(pcEnt, start_cp(i), control_pt(j), crosspp(1), ratio(1)))) Then side(j) = 1.0
+			Next j
 			' The centre lies on both offset circles, so their crossings are the candidates.
-			ncross = kVecCalcCross2Cir(center(0), Math.Abs(colangc(0) * r + bigrm(0)), center(1), Math.Abs(colangc(1) * r + bigrm(1)), crosspp)
+			ncross = kVecCalcCross2Cir(center(0), Math.Abs(side(0) * r + bigrm(0)), center(1), Math.Abs(side(1) * r + bigrm(1)), crosspp)
 			If (ncross <> 0) Then
 				If (ncross > 1) Then
-					For prpx = 0 To 1
-						ratio(prpx) = 0.0
-						For prpy = 0 To 1
-							vtt = _kVecCalcSubVec(control_pt(prpy), crosspp(prpx))
+					For j = 0 To 1
+						ratio(j) = 0.0
+						For k = 0 To 1
+							vtt = _kVecCalcSubVec(control_pt(k), crosspp(j))
 							ans = _hypot(vtt.X, vtt.Y)
-							ratio(prpx) = ratio(prpx) + Math.Abs(ans - r)
-						Next prpy
-					Next prpx
+							ratio(j) = ratio(j) + Math.Abs(ans - r)
+						Next k
+					Next j
 					If (ratio(1) < ratio(0)) Then crosspp(0) = crosspp(1)
 				End If
-				carc3(cwet) = crosspp(0)
-				cwet += 1
+				carc3(ncand) = crosspp(0)
+				ncand += 1
 			End If
-		Next plpy
-		If (cwet = 0) Then
+		Next i
+		If (ncand = 0) Then
 			circ2TRcarCar = False
 			Exit Function
 		End If
-		If (cwet > 1) Then
-			For prpx = 0 To 2 - 1
-				ratio(prpx) = 0.0
-				For prpy = 0 To 2 - 1
-					vtt = _kVecCalcSubVec(control_pt(prpy), carc3(prpx))
+		If (ncand > 1) Then
+			For j = 0 To 2 - 1
+				ratio(j) = 0.0
+				For k = 0 To 2 - 1
+					vtt = _kVecCalcSubVec(control_pt(k), carc3(j))
 					ans = _hypot(vtt.X, vtt.Y)
-					ratio(prpx) = ratio(prpx) + Math.Abs(ans - r)
-				Next prpy
-			Next prpx
+					ratio(j) = ratio(j) + Math.Abs(ans - r)
+				Next k
+			Next j
 			If (ratio(1) < ratio(0)) Then carc3(0) = carc3(1)
 		End If
 		cp = carc3(0)
