@@ -2351,37 +2351,37 @@ BPllCTS:
         s1 = 2.0# * ((((-sin1 * rx1) / g3) / g3) + (((cos1 * ry1) / g4) / g4))
         t1 = 2.0# * cos1 * sin1 * (1.0# / g3 / g3 - 1.0# / g4 / g4)
         Dim p0 As Double = ((rx1 * rx1 / g3) / g3) + (((ry1 * ry1) / g4) / g4) - 1.0#
-        Dim g_one_over_G3_2 As Double '/* 1/(G1*G1) */
-        Dim g_one_over_G4_2 As Double ' /* 1/(G2*G2) */
-        g_one_over_G3_2 = (1.0# / g1 / g1)
-        g_one_over_G4_2 = (1.0# / g2 / g2)
-        zp(0) = r0 - ((g_one_over_G3_2 / g_one_over_G4_2) * s0)
-        zp(1) = (s0 / g_one_over_G4_2) + p0
-        zp(2) = s0 - ((g_one_over_G4_2 / g_one_over_G3_2) * r0)
-        zp(3) = (r0 / g_one_over_G3_2) + p0
+        Dim g_one_over_G1_2 As Double '/* 1/(G1*G1) */
+        Dim g_one_over_G2_2 As Double ' /* 1/(G2*G2) */
+        g_one_over_G1_2 = (1.0# / g1 / g1)
+        g_one_over_G2_2 = (1.0# / g2 / g2)
+        zp(0) = r0 - ((g_one_over_G1_2 / g_one_over_G2_2) * s0)
+        zp(1) = (s0 / g_one_over_G2_2) + p0
+        zp(2) = s0 - ((g_one_over_G2_2 / g_one_over_G1_2) * r0)
+        zp(3) = (r0 / g_one_over_G1_2) + p0
 
         ' ku ends at 4 when the leading coefficient a0(0) exceeds NERZERO12, and at 0 otherwise.
         ' While a0(0) is small, each later coefficient overwrites a0(0).
         ku = 0
-        a0(ku) = (zp(0) * zp(0)) + g_one_over_G3_2 / g_one_over_G4_2 * t1 * t1
+        a0(ku) = (zp(0) * zp(0)) + g_one_over_G1_2 / g_one_over_G2_2 * t1 * t1
 
         If (Math.Abs(a0(0)) > NERZERO12) Then ku = ku + 1
 
 
-        a0(ku) = 2.0# * ((r1 * zp(0)) + g_one_over_G3_2 / g_one_over_G4_2 * s1 * t1)
+        a0(ku) = 2.0# * ((r1 * zp(0)) + g_one_over_G1_2 / g_one_over_G2_2 * s1 * t1)
         If (Math.Abs(a0(0)) > NERZERO12) Then ku = ku + 1
 
 
-        a0(ku) = (r1 * r1) + g_one_over_G3_2 / g_one_over_G4_2 * s1 * s1 - t1 * t1 / g_one_over_G4_2 + 2.0# * zp(0) * zp(1)
+        a0(ku) = (r1 * r1) + g_one_over_G1_2 / g_one_over_G2_2 * s1 * s1 - t1 * t1 / g_one_over_G2_2 + 2.0# * zp(0) * zp(1)
 
         If (Math.Abs(a0(0)) > NERZERO12) Then ku = ku + 1
 
 
-        a0(ku) = 2.0# * ((r1 * zp(1)) - (s1 * t1 / g_one_over_G4_2))
+        a0(ku) = 2.0# * ((r1 * zp(1)) - (s1 * t1 / g_one_over_G2_2))
 
         If (Math.Abs(a0(0)) > NERZERO12) Then ku = ku + 1
 
-        a0(ku) = (zp(1) * zp(1)) - (s1 * s1 / g_one_over_G4_2)
+        a0(ku) = (zp(1) * zp(1)) - (s1 * s1 / g_one_over_G2_2)
         If (Math.Abs(a0(0)) < NERZERO12) Then
             ku = 0
             Return
