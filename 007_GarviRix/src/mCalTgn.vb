@@ -284,7 +284,7 @@ Public Class mCalTgn
 		Dim new_point, new_point1 As Vector
 		Dim last_control_point(1) As Vector
 		Dim dirx, diry As Double
-		Dim elli_rotm, elli_rotp As Double
+		Dim dist0, dist1 As Double
 		Dim ent_point(1) As Vector
 		'//////////////////////////////////////////////////////////
 		control_point(0) = vt0
@@ -300,8 +300,8 @@ Public Class mCalTgn
 			Else
 				pcEnt = pcEnt1
 			End If
-			chg1 = kVecCalcDistNear(pcEnt, line_point(n), control_point(n), new_point, elli_rotm)
-			chg2 = kVecCalcDistFar(pcEnt, line_point(n), control_point(n), new_point1, elli_rotp)
+			chg1 = kVecCalcDistNear(pcEnt, line_point(n), control_point(n), new_point, dist0)
+			chg2 = kVecCalcDistFar(pcEnt, line_point(n), control_point(n), new_point1, dist1)
 			If chg1 < chg2 Then
 				control_point(n) = new_point
 				fl(n) = 0
@@ -826,16 +826,16 @@ Public Class mCalTgn
 
 
 	Friend Function kCalcCommonPt(ByVal pcEnt0 As CMxEnt, ByVal pcEnt1 As CMxEnt, ByVal pHit() As Vector) As Boolean
-		Dim axay, cxdx, pLaxi, pLdeg As Double
-		Dim diame(2), radia(2), angle(2) As Double
+		Dim axay, cxdx, sine, cosin As Double
+		Dim elli_a(2), elli_b(2), angle(2) As Double
 		Dim center(2), hangou(2), rouku(2), vtt, pHit1(2) As Vector
 		Dim lp As Integer
 
-		_kGetElpsData(pcEnt0, center(0), hangou(0), rouku(0), diame(0), radia(0), angle(0))
-		_kGetElpsData(pcEnt1, center(1), hangou(1), rouku(1), diame(1), radia(1), angle(1))
+		_kGetElpsData(pcEnt0, center(0), hangou(0), rouku(0), elli_a(0), elli_b(0), angle(0))
+		_kGetElpsData(pcEnt1, center(1), hangou(1), rouku(1), elli_a(1), elli_b(1), angle(1))
 
 		' Two concentric circles share no point.
-		If ((Math.Abs(diame(0) - radia(0)) < NERZERO6) And (Math.Abs(diame(1) - radia(1)) < NERZERO6)) Then
+		If ((Math.Abs(elli_a(0) - elli_b(0)) < NERZERO6) And (Math.Abs(elli_a(1) - elli_b(1)) < NERZERO6)) Then
 			If (Math.Abs(center(0).X - center(1).X) < NERZERO6) And (Math.Abs(center(0).Y - center(1).Y) < NERZERO6) Then
 				kCalcCommonPt = False
 				Exit Function
@@ -848,30 +848,30 @@ Public Class mCalTgn
 		' If both nearest points coincide, the entities touch there, and the touching point is
 		' worked out in pcEnt0's frame.
 		If (Math.Abs(pHit1(0).X - pHit1(1).X) < NERZERO6) And (Math.Abs(pHit1(0).Y - pHit1(1).Y) < NERZERO6) Then
-			pLaxi = Math.Sin(angle(0))
-			pLdeg = Math.Cos(angle(0))
-			kVecCalcEarcAxisRot(pHit1(0), vtt, center(0), pLaxi, pLdeg)
+			sine = Math.Sin(angle(0))
+			cosin = Math.Cos(angle(0))
+			kVecCalcEarcAxisRot(pHit1(0), vtt, center(0), sine, cosin)
 			pHit1(0).X = vtt.X
 			pHit1(0).Y = vtt.Y
-			kVecCalcTouchOval(vtt, pHit1(1), diame(0), radia(0))
+			kVecCalcTouchOval(vtt, pHit1(1), elli_a(0), elli_b(0))
 			For lp = 0 To 1
-				kVecCalcEarcAxisOrg(pHit1(lp), pHit(lp), center(0), pLaxi, pLdeg)
+				kVecCalcEarcAxisOrg(pHit1(lp), pHit(lp), center(0), sine, cosin)
 			Next lp
 			kCalcCommonPt = True
 			Exit Function
 		End If
 		For lp = 0 To 1
-			pLaxi = Math.Sin(angle(lp))
-			pLdeg = Math.Cos(angle(lp))
-			kVecCalcEarcAxisRot(pHit1(lp), vtt, center(lp), pLaxi, pLdeg)
-			' cxdx = b²x² + a²y² - a²b² (a = diame, b = radia), which is zero when the point lies
+			sine = Math.Sin(angle(lp))
+			cosin = Math.Cos(angle(lp))
+			kVecCalcEarcAxisRot(pHit1(lp), vtt, center(lp), sine, cosin)
+			' cxdx = b²x² + a²y² - a²b² (a = elli_a, b = elli_b), which is zero when the point lies
 			' on ellipse lp. Example: a=2, b=1, point (2,0) gives 4 + 0 - 4 = 0. The NERZERO6 test
 			' is on this scaled value, so the tolerance in x²/a² + y²/b² shrinks as a²b² grows.
-			cxdx = radia(lp) * radia(lp) * vtt.X * vtt.X + diame(lp) * diame(lp) * vtt.Y * vtt.Y - diame(lp) * diame(lp) * radia(lp) * radia(lp)
+			cxdx = elli_b(lp) * elli_b(lp) * vtt.X * vtt.X + elli_a(lp) * elli_a(lp) * vtt.Y * vtt.Y - elli_a(lp) * elli_a(lp) * elli_b(lp) * elli_b(lp)
 			If (Math.Abs(cxdx) < NERZERO6) Then
-				kVecCalcTouchOval(vtt, pHit1(lp), diame(lp), radia(lp))
-				kVecCalcEarcAxisOrg(vtt, pHit(0), center(lp), pLaxi, pLdeg)
-				kVecCalcEarcAxisOrg(pHit1(lp), pHit(1), center(lp), pLaxi, pLdeg)
+				kVecCalcTouchOval(vtt, pHit1(lp), elli_a(lp), elli_b(lp))
+				kVecCalcEarcAxisOrg(vtt, pHit(0), center(lp), sine, cosin)
+				kVecCalcEarcAxisOrg(pHit1(lp), pHit(1), center(lp), sine, cosin)
 				kCalcCommonPt = True
 				Exit Function
 			End If
@@ -1042,12 +1042,12 @@ Public Class mCalTgn
 
 	Friend Function circ2TRcarCar(ByVal car1 As CMxEnt, ByVal car2 As CMxEnt, ByVal hit1 As Vector, ByVal hit2 As Vector, ByVal r As Double, ByRef cp As Vector) As Boolean
 
-		Dim plpx, plpy, prpx, prpy As Integer
+		Dim nstart, i, j, k As Integer
 		Dim ans As Double
-		Dim colangc(2), ratio(2), bigrm(2) As Double
-		Dim crosspp(2), carc3(2), center(2), whether(2) As Vector
+		Dim side(2), ratio(2), bigrm(2) As Double
+		Dim crosspp(2), carc3(2), center(2), start_cp(2) As Vector
 		Dim control_pt(2), vtt As Vector
-		Dim cwet As Integer = 0, ncross As Integer
+		Dim ncand As Integer = 0, ncross As Integer
 
 		'------------------------------------------------------------------
 		'Prepar the preliminary information
@@ -1067,64 +1067,64 @@ Public Class mCalTgn
 		End If
 		control_pt(0) = hit1
 		control_pt(1) = hit2
-		If (_kCalcCirc2PR(hit1, hit2, r, whether(0)) = False) Or (_kCalcCirc2PR(hit2, hit1, r, whether(1)) = False) Then
-			whether(0) = _kVecCalcAddVec(hit1, hit2)
-			whether(0) = _kVecCalcMulVec(0.5, whether(0))
-			plpx = 1
+		If (_kCalcCirc2PR(hit1, hit2, r, start_cp(0)) = False) Or (_kCalcCirc2PR(hit2, hit1, r, start_cp(1)) = False) Then
+			start_cp(0) = _kVecCalcAddVec(hit1, hit2)
+			start_cp(0) = _kVecCalcMulVec(0.5, start_cp(0))
+			nstart = 1
 		Else
-			plpx = 2
+			nstart = 2
 		End If
 
 		'-----------------------------------------------------------------
 		' Process for getting center pt by the tangent 1 point method and
 		' also count the items which is located in the figureground.
-		For plpy = 0 To (plpx - 1)
-			For prpx = 0 To 1
-				vtt = _kVecCalcSubVec(center(prpx), whether(plpy))
+		For i = 0 To (nstart - 1)
+			For j = 0 To 1
+				vtt = _kVecCalcSubVec(center(j), start_cp(i))
 				ans = _hypot(vtt.X, vtt.Y)
 				' -1 means the circle touches from inside (|R - r|) and +1 from outside (R + r).
 				' +1 is set only when the start centre lies outside the circle and the near result
 				' wins. And does not short-circuit, so both distance calls always run.
-				colangc(prpx) = -1.0
+				side(j) = -1.0
 				Dim pcEnt As CMxEnt
-				If prpx = 0 Then
+				If j = 0 Then
 					pcEnt = car1
 				Else
 					pcEnt = car2
 				End If
-				If ((ans > bigrm(prpx)) And (kVecCalcDistNear(pcEnt, whether(plpy), control_pt(prpx), crosspp(0), ratio(0)) < kVecCalcDistFar(pcEnt, whether(plpy), control_pt(prpx), crosspp(1), ratio(1)))) Then colangc(prpx) = 1.0
-			Next prpx
+				If ((ans > bigrm(j)) And (kVecCalcDistNear(pcEnt, start_cp(i), control_pt(j), crosspp(0), ratio(0)) < kVecCalcDistFar(pcEnt, start_cp(i), control_pt(j), crosspp(1), ratio(1)))) Then side(j) = 1.0
+			Next j
 			' The centre lies on both offset circles, so their crossings are the candidates.
-			ncross = kVecCalcCross2Cir(center(0), Math.Abs(colangc(0) * r + bigrm(0)), center(1), Math.Abs(colangc(1) * r + bigrm(1)), crosspp)
+			ncross = kVecCalcCross2Cir(center(0), Math.Abs(side(0) * r + bigrm(0)), center(1), Math.Abs(side(1) * r + bigrm(1)), crosspp)
 			If (ncross <> 0) Then
 				If (ncross > 1) Then
-					For prpx = 0 To 1
-						ratio(prpx) = 0.0
-						For prpy = 0 To 1
-							vtt = _kVecCalcSubVec(control_pt(prpy), crosspp(prpx))
+					For j = 0 To 1
+						ratio(j) = 0.0
+						For k = 0 To 1
+							vtt = _kVecCalcSubVec(control_pt(k), crosspp(j))
 							ans = _hypot(vtt.X, vtt.Y)
-							ratio(prpx) = ratio(prpx) + Math.Abs(ans - r)
-						Next prpy
-					Next prpx
+							ratio(j) = ratio(j) + Math.Abs(ans - r)
+						Next k
+					Next j
 					If (ratio(1) < ratio(0)) Then crosspp(0) = crosspp(1)
 				End If
-				carc3(cwet) = crosspp(0)
-				cwet += 1
+				carc3(ncand) = crosspp(0)
+				ncand += 1
 			End If
-		Next plpy
-		If (cwet = 0) Then
+		Next i
+		If (ncand = 0) Then
 			circ2TRcarCar = False
 			Exit Function
 		End If
-		If (cwet > 1) Then
-			For prpx = 0 To 2 - 1
-				ratio(prpx) = 0.0
-				For prpy = 0 To 2 - 1
-					vtt = _kVecCalcSubVec(control_pt(prpy), carc3(prpx))
+		If (ncand > 1) Then
+			For j = 0 To 2 - 1
+				ratio(j) = 0.0
+				For k = 0 To 2 - 1
+					vtt = _kVecCalcSubVec(control_pt(k), carc3(j))
 					ans = _hypot(vtt.X, vtt.Y)
-					ratio(prpx) = ratio(prpx) + Math.Abs(ans - r)
-				Next prpy
-			Next prpx
+					ratio(j) = ratio(j) + Math.Abs(ans - r)
+				Next k
+			Next j
 			If (ratio(1) < ratio(0)) Then carc3(0) = carc3(1)
 		End If
 		cp = carc3(0)
