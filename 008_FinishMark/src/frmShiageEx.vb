@@ -1052,9 +1052,8 @@ L0:
         Call Me.SetStyle(ControlStyles.DoubleBuffer, True)
         Call Me.SetStyle(ControlStyles.UserPaint, True)
         Call Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
-        ' -1 is HWND_TOPMOST, and flags 3 (SWP_NOSIZE or SWP_NOMOVE) keep the current size and
-        ' position.
-        Call SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 3)
+        ' SWP_NOSIZE and SWP_NOMOVE keep the current size and position.
+        Call SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
 
 
         ' The dialog is centred on the primary screen, wherever the host window is.
