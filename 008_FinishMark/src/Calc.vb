@@ -132,7 +132,7 @@ Module Calc
     Public Function ChkPointOnLine(ByRef p1 As Vector, ByRef p2 As Vector, ByRef cp As Vector) As Boolean
         ' Each product is at most NERZERO only when cp lies between the ends on that axis. This
         ' checks the bounding box only, which is enough for a point already on the line.
-        If CBool(((p1.x - cp.x) * (p2.x - cp.x) <= NERZERO) And ((p1.y - cp.y) * (p2.y - cp.y) <= NERZERO)) Then
+        If ((p1.x - cp.x) * (p2.x - cp.x) <= NERZERO) And ((p1.y - cp.y) * (p2.y - cp.y) <= NERZERO) Then
             ChkPointOnLine = True
         Else
             ChkPointOnLine = False

@@ -40,7 +40,7 @@ Public Class frmShiageEx
         End If
     End Sub
     Public Function SetINIString(ByVal Section As String, ByVal Key As String, ByVal str As String, ByVal iniName As String) As Boolean
-        Return CBool(CInt(WritePrivateProfileString(Section, Key, str, iniName)))
+        Return CBool(WritePrivateProfileString(Section, Key, str, iniName))
     End Function
     '項目追加
     Private Sub AddList(ByRef fName As String, ByRef combo As ComboBox)
