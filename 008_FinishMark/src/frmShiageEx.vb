@@ -150,8 +150,6 @@ Public Class frmShiageEx
                     Dim bAng As Single
                     Dim eAng As Single
 
-                    Dim pnt As Point
-
                     cX = 80
                     cY = 20
                     r0 = 20
@@ -165,8 +163,7 @@ Public Class frmShiageEx
                     Call DRAW_ARC(g, cX, cY, r0, bAng, eAng, 0, 0, 0, 0, 2, 0)
 
 
-                    pnt = New Point(108, 42)
-                    LabelF.Location = pnt
+                    LabelF.Location = New Point(108, 42)
 
 
 
@@ -185,12 +182,8 @@ Public Class frmShiageEx
                     Call DRAW_LINE(g, P1X, P1Y, P2X, P2Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P2X, P2Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P1X, P1Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
-                    Dim pnt As Point
-                    pnt = New Point(100, 80)
-                    LabelF.Location = pnt
-                    Dim pnts As Point
-                    pnts = New Point(160, 45)
-                    labelC.Location = pnts
+                    LabelF.Location = New Point(100, 80)
+                    labelC.Location = New Point(160, 45)
 
                 Case 2
 
@@ -217,12 +210,8 @@ Public Class frmShiageEx
                     Call DRAW_LINE(g, P1X, P1Y, P2X, P2Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P2X, P2Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P1X, P1Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
-                    Dim pnt As Point
-                    pnt = New Point(110, 80)
-                    LabelF.Location = pnt
-                    Dim pnts As Point
-                    pnts = New Point(180, 45)
-                    labelC.Location = pnts
+                    LabelF.Location = New Point(110, 80)
+                    labelC.Location = New Point(180, 45)
 
                 Case 3
                     P1X = 40
@@ -261,12 +250,8 @@ Public Class frmShiageEx
                     Call DRAW_LINE(g, P1X, P1Y, P2X, P2Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P2X, P2Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P1X, P1Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
-                    Dim pnt As Point
-                    pnt = New Point(90, 80)
-                    LabelF.Location = pnt
-                    Dim pnts As Point
-                    pnts = New Point(180, 45)
-                    labelC.Location = pnts
+                    LabelF.Location = New Point(90, 80)
+                    labelC.Location = New Point(180, 45)
 
                 Case 4
 
@@ -318,12 +303,8 @@ Public Class frmShiageEx
                     Call DRAW_LINE(g, P1X, P1Y, P2X, P2Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P2X, P2Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
                     Call DRAW_LINE(g, P1X, P1Y, P3X, P3Y, 0, 0, 0, 0, 2, 0)
-                    Dim pnt As Point
-                    pnt = New Point(70, 80)
-                    LabelF.Location = pnt
-                    Dim pnts As Point
-                    pnts = New Point(180, 45)
-                    labelC.Location = pnts
+                    LabelF.Location = New Point(70, 80)
+                    labelC.Location = New Point(180, 45)
             End Select
 
 
@@ -672,11 +653,9 @@ GET_FILL_COLOR_NPR:
         Call mVecC._kVecCalcAngle3P(vP1, vP2, vP3)
         th1 = mVecC.Rtd(ANG1)
         th2 = mVecC.Rtd(ANG2)
-        Dim fs As Single
-        fs = 180
 
         Try
-            g.DrawArc(PP, CSng(vP1.X - R), CSng(vP1.Y + R), Me.MmTodot(R * 2), Me.MmTodot(R * 2), -th2, fs)
+            g.DrawArc(PP, CSng(vP1.X - R), CSng(vP1.Y + R), Me.MmTodot(R * 2), Me.MmTodot(R * 2), -th2, 180)
         Catch ex As Exception
             PP.Dispose()
             Return (False)
@@ -843,11 +822,9 @@ GET_FILL_COLOR_NPR:
         'Global変数！
 
         gTxStyleName = FILE_NAME
-        Dim sfile As String = ""
-        sfile = System.IO.Path.GetFileName(FILE_NAME)
 
         '文字ｽﾀｲﾙ名表示
-        TxStyle.Text = sfile
+        TxStyle.Text = System.IO.Path.GetFileName(FILE_NAME)
 
 L0:
     End Sub
