@@ -23,18 +23,18 @@ Class CLanrilor
     ''' checked. Returns 0 when the walk ends without a match.
     ''' </summary>
     Private Function GetWMFrameWind() As Integer
-        Dim lpClassName As String
+        Dim lpWindowName As String
         Dim hwnd As Integer
         Dim FindWind As Integer
 
-        lpClassName = New String(Chr(0), 256)
+        lpWindowName = New String(Chr(0), 256)
         hwnd = GetForegroundWindow()
         Do
             If hwnd = 0 Then Return 0
-            GetWindowText(hwnd, lpClassName, 256)
+            GetWindowText(hwnd, lpWindowName, 256)
             ' Matches on the first 13 characters of the title text, not on the window class, so
             ' any window whose title starts this way is taken.
-            If Left(lpClassName, 13) = "M-Draf Spirit" Then
+            If Left(lpWindowName, 13) = "M-Draf Spirit" Then
                 FindWind = hwnd
                 Exit Do
             End If
