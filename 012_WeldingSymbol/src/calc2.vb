@@ -1045,16 +1045,16 @@ Module calc2
             If (x >= 0) Then
                 CalcAtan = 0
             Else
-                CalcAtan = 3.14159265359
+                CalcAtan = PI
             End If
         ElseIf ((x > 0) And (y > 0)) Then
             CalcAtan = Math.Atan(y / x)
         ElseIf (x > 0) And (y < 0) Then
             CalcAtan = 6.28318530718 + Math.Atan(y / x)
         ElseIf ((x < 0) And (y > 0)) Then
-            CalcAtan = 3.14159265359 + Math.Atan(y / x)
+            CalcAtan = PI + Math.Atan(y / x)
         ElseIf ((x < 0) And (y < 0)) Then
-            CalcAtan = 3.14159265359 + Math.Atan(y / x)
+            CalcAtan = PI + Math.Atan(y / x)
         End If
     End Function
     Public Function Calc3pa(ByRef cp As Vector, ByRef sp As Vector, ByRef ep As Vector) As Double
