@@ -537,9 +537,9 @@ Partial Class WeldingSymbol
         Dim DocObj
         DocObj = AppObj.ActiveDocument
 
-        ' -1 is HWND_TOPMOST and 3 is SWP_NOSIZE plus SWP_NOMOVE, so the dialog stays above other
+        ' HWND_TOPMOST with SWP_NOSIZE and SWP_NOMOVE keeps the dialog above other
         ' windows without changing size or place. The zero coordinates are ignored.
-        SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 3)
+        SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
 
         ' Centres the form on the primary screen, e.g. a screen width of 1920 and a form width of
         ' 600 give x = 660.
