@@ -371,12 +371,11 @@ Module calc2
             Return False
         End If
 
-        Dim sysVclcCross2LinRet = sysVclcCross2Lin(p1(0), p1(1), p2(0), p2(1), hit)
         '   質問： もし sys xxxx 関数がエラーを返さないとき、 出力パラメータは安定してますか？
         '   答え： リズム11号sys xxxx 関数は必ずエラーを返す
         '
         '		ですからエラーを返さないとき、　sys xxxx　関数の出力パラメータが安定している
-        If sysVclcCross2LinRet = False Then
+        If sysVclcCross2Lin(p1(0), p1(1), p2(0), p2(1), hit) = False Then
             Return False
         End If
 
