@@ -224,7 +224,7 @@ Partial Class WeldingSymbol
         Btn_Sita_Kigo_After()
     End Sub
 
-    Private Sub _Btn_Sita_kig_15_Click(sender As Object, e As EventArgs) Handles _Btn_Sita_kigo_15.Click
+    Private Sub _Btn_Sita_kigo_15_Click(sender As Object, e As EventArgs) Handles _Btn_Sita_kigo_15.Click
         Btn_Sita_Kigo_Before()
         Sita_kigo_No = 15
         _Btn_Sita_15.Visible = True

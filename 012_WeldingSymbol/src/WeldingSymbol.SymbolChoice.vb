@@ -896,7 +896,7 @@ Partial Friend Class WeldingSymbol
     ''' Same layout as type 3 on this side, with all five labels shown and the selector keeping its
     ''' earlier state.
     ''' </summary>
-    Private Sub _Btn_Sita_kig_5_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles _Btn_Sita_kigo_5.Click
+    Private Sub _Btn_Sita_kigo_5_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles _Btn_Sita_kigo_5.Click
         Btn_Sita_Kigo_Before()
         Sita_kigo_No = 5
         _Btn_Sita_5.Visible = True
