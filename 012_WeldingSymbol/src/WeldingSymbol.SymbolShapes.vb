@@ -171,8 +171,8 @@ Partial Friend Class WeldingSymbol
     Private Sub Nikumori_syori(ByRef joge As Double, ByVal kx As Double, ByVal ky As Double)
         ' kx and ky are ByVal here, so moving kx for the second mark does not reach the caller.
         Call bido_syori(joge, kx, ky)
-        ' Muki_No runs 0 to 3, so the second mark sits 0, 6, 12 or 18 times Bai to the right; at 0
-        ' both marks fall on the same point.
+        ' Muki_No (the flag direction) is 1 or -1, so the second mark sits 6 times Bai to the
+        ' right or to the left.
         kx = kx + 6 * Muki_No * Bai
         ky = ky
         Call bido_syori(joge, kx, ky)
