@@ -134,11 +134,6 @@ Partial Friend Class WeldingSymbol
 #End Region
 #Region "ボタン操作"
 	Private Sub Btn_Reset_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Btn_Reset.MouseDown
-		' Converts to the old 1/2/4 button codes, e.g. MouseButtons.Left (&H100000) gives 1 and
-		' Right (&H200000) gives 2.
-		Dim Button As Short = eventArgs.Button \ &H100000
-		' Keys.Shift (&H10000) gives 1 and Keys.Control (&H20000) gives 2.
-		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		'クリア
 		Hata_No = 0
 		Bunki_No = 0
