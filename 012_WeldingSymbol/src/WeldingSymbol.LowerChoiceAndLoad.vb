@@ -360,9 +360,7 @@ Partial Class WeldingSymbol
         ' time. Any error here is ignored.
         On Error Resume Next
 
-        Dim GL_ERF As Boolean
-        GL_ERF = False
-        MdrafEnable(GL_ERF)
+        MdrafEnable(False)
 
         Me.Activate()
     End Sub
@@ -638,11 +636,9 @@ EndOfLine:
 
     Private Sub WeldingSymbol_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
-        Dim GL_ERF As Boolean
-        GL_ERF = True
         ' True reverses the False passed in Paint. End then stops the whole process, so closing
         ' this dialog ends the program.
-        MdrafEnable(GL_ERF)
+        MdrafEnable(True)
 
         End
     End Sub
