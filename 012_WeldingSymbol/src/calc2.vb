@@ -371,12 +371,11 @@ Module calc2
             Return False
         End If
 
-        Dim sysVclcCross2LinRet = sysVclcCross2Lin(p1(0), p1(1), p2(0), p2(1), hit)
         '   質問： もし sys xxxx 関数がエラーを返さないとき、 出力パラメータは安定してますか？
         '   答え： リズム11号sys xxxx 関数は必ずエラーを返す
         '
         '		ですからエラーを返さないとき、　sys xxxx　関数の出力パラメータが安定している
-        If sysVclcCross2LinRet = False Then
+        If sysVclcCross2Lin(p1(0), p1(1), p2(0), p2(1), hit) = False Then
             Return False
         End If
 
@@ -1045,16 +1044,16 @@ Module calc2
             If (x >= 0) Then
                 CalcAtan = 0
             Else
-                CalcAtan = 3.14159265359
+                CalcAtan = PI
             End If
         ElseIf ((x > 0) And (y > 0)) Then
             CalcAtan = Math.Atan(y / x)
         ElseIf (x > 0) And (y < 0) Then
             CalcAtan = 6.28318530718 + Math.Atan(y / x)
         ElseIf ((x < 0) And (y > 0)) Then
-            CalcAtan = 3.14159265359 + Math.Atan(y / x)
+            CalcAtan = PI + Math.Atan(y / x)
         ElseIf ((x < 0) And (y < 0)) Then
-            CalcAtan = 3.14159265359 + Math.Atan(y / x)
+            CalcAtan = PI + Math.Atan(y / x)
         End If
     End Function
     Public Function Calc3pa(ByRef cp As Vector, ByRef sp As Vector, ByRef ep As Vector) As Double

@@ -224,7 +224,7 @@ Partial Class WeldingSymbol
         Btn_Sita_Kigo_After()
     End Sub
 
-    Private Sub _Btn_Sita_kig_15_Click(sender As Object, e As EventArgs) Handles _Btn_Sita_kigo_15.Click
+    Private Sub _Btn_Sita_kigo_15_Click(sender As Object, e As EventArgs) Handles _Btn_Sita_kigo_15.Click
         Btn_Sita_Kigo_Before()
         Sita_kigo_No = 15
         _Btn_Sita_15.Visible = True
@@ -360,9 +360,7 @@ Partial Class WeldingSymbol
         ' time. Any error here is ignored.
         On Error Resume Next
 
-        Dim GL_ERF As Boolean
-        GL_ERF = False
-        MdrafEnable(GL_ERF)
+        MdrafEnable(False)
 
         Me.Activate()
     End Sub
@@ -537,9 +535,9 @@ Partial Class WeldingSymbol
         Dim DocObj
         DocObj = AppObj.ActiveDocument
 
-        ' -1 is HWND_TOPMOST and 3 is SWP_NOSIZE plus SWP_NOMOVE, so the dialog stays above other
+        ' HWND_TOPMOST with SWP_NOSIZE and SWP_NOMOVE keeps the dialog above other
         ' windows without changing size or place. The zero coordinates are ignored.
-        SetWindowPos(Me.Handle.ToInt32, -1, 0, 0, 0, 0, 3)
+        SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
 
         ' Centres the form on the primary screen, e.g. a screen width of 1920 and a form width of
         ' 600 give x = 660.
@@ -638,11 +636,9 @@ EndOfLine:
 
     Private Sub WeldingSymbol_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
-        Dim GL_ERF As Boolean
-        GL_ERF = True
         ' True reverses the False passed in Paint. End then stops the whole process, so closing
         ' this dialog ends the program.
-        MdrafEnable(GL_ERF)
+        MdrafEnable(True)
 
         End
     End Sub
