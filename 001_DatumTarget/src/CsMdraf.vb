@@ -51,6 +51,7 @@ Public Class CsMdraf
         Else
             sAppPath = CType(RegKey.GetValue("ExecPath"), String)
             If sAppPath Is Nothing Then
+                RegKey.Close()
                 Ret = False
             Else
                 RegKey.Close()
@@ -171,7 +172,11 @@ Public Class CsMdraf
         PropObj = lpProp
         ' False only when the property array could not be read. Any ByRef argument whose item is
         ' absent keeps the caller's value.
-        If Ret <> 1 Then Exit Function
+        If Ret <> 1 Then
+            If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+            AppObj = Nothing
+            Exit Function
+        End If
         For Count = 0 To CInt(PropObj.GetCount) - 1
             '-- 取得
             lpsItem = "" : lpsVal = ""
