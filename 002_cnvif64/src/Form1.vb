@@ -330,8 +330,8 @@ CnvStart:
                 cnvOpt1 = 7
             End If
         End If
-        ' From here on, an error raised by the conversion call jumps to ErrBranch2, which returns
-        ' True. The caller cannot tell it apart from a successful conversion.
+        ' From here on, an error raised by the conversion call jumps to ErrBranch2, which shows a
+        ' message and returns False.
         On Error GoTo ErrBranch2
         If logCheck.Checked = False Then
             RetSts = (CvDataMix(strSrcName, (strDstPath & strDstFile), cnvOpt1, "") <> 0)
@@ -355,7 +355,9 @@ ErrBranch:
         ConvertFile = False
         Exit Function
 ErrBranch2:
-        ConvertFile = True
+        strFile = strSrcPath & strSrcFile & " の変換に失敗しました。" & Err.Description & " " & Err.Number.ToString
+        res = MsgBox(strFile, vbExclamation, "M-Draf データコンバータ")
+        ConvertFile = False
     End Function
 
     Private Sub ConvSrcFileList()
@@ -386,13 +388,13 @@ ErrBranch2:
         pathDelim = Strings.Left(srcFileName.Text, 1)
         ' A source name starting with "*" is still a pattern and names no file, so there is
         ' nothing to convert.
-        If pathDelim = "*" Then Exit Sub
+        If pathDelim = "*" Then GoTo Cnv_end
         '存在チェック
         On Error GoTo fpErrBranch
         If Dir(strSrcPath & srcFileName.Text) = "" Then
             CheckPath = (srcFileName.Text & " は存在しません。")
             res = MsgBox(CheckPath, vbExclamation, "M-Draf データコンバータ")
-            Exit Sub
+            GoTo Cnv_end
         End If
         pathDelim = Strings.Right(srcFileName.Text, 3)
         pathDelim = StrConv(pathDelim, vbUpperCase)
@@ -402,7 +404,7 @@ ErrBranch2:
             strCmdLine = strCmdLine & """" & strSrcPath & srcFileName.Text & """"
         Else
             If srcFileList.SelectedIndex = -1 Then
-                Exit Sub
+                GoTo Cnv_end
             End If
             pathDelim = Strings.Right(dstDirPath.Text, 1)
             If pathDelim = "\" Then
@@ -434,9 +436,8 @@ ErrBranch2:
         StartUp.wShowWindow = SW_SHOWNA ' SW_SHOWMINIMIZED = 2, SW_SHOWMINNOACTIVE = 7
         strCmdLine = strCmdLine & " " & """" & pHomeDir & """"
         res = CreateProcess(sNULL, strCmdLine, 0, 0, 1, 0, sNULL, sNULL, StartUp, ProssIF)
-        ' &HFFFF& is 65,535 ms, so the wait ends after about 65 seconds even if the child is still
-        ' running. The handles are closed either way.
-        res = WaitForSingleObject(ProssIF.hProcess, &HFFFF&)
+        ' INFINITE makes the wait last until the child exits. The handles are then closed.
+        res = WaitForSingleObject(ProssIF.hProcess, INFINITE)
         res = CloseHandle(ProssIF.hThread)
         res = CloseHandle(ProssIF.hProcess)
         Me.DiskSpace.Text = getFreeSpaceStr(dstDirPath.Text)
@@ -602,6 +603,7 @@ ErrBranch:
 		Dim getdrv As String
 		On Error GoTo NEXT_1
 		getdrv = FolderSelect.ShowDialog1(Me.Handle.ToInt64(), "変換元フォルダ", (srcDirPath.Text))
+		If getdrv = "" Then Exit Sub
 		' test->
 		srcDrvList.Drive = getdrv
 		srcDirList.Path = getdrv
@@ -914,6 +916,7 @@ LABEL1:
         If System.Diagnostics.Process.GetProcessesByName(exName).GetUpperBound(0) > 0 Then
             MsgBox("データコンバータはすでに起動しています")
             Me.Close()
+            End
         End If
         Dim userPath As String
         ' GlobalFindAtom returns 0 when the atom is absent. The window and protector checks run
@@ -1169,6 +1172,7 @@ LABEL1:
 	Private Sub srcFileList_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles srcFileList.SelectedIndexChanged
 		Dim ii As Short
 		ii = srcFileList.SelectedIndex
+		If ii < 0 Then Exit Sub
 		srcFileName.Text = srcFileList.Items(ii)
 		If srcFileList.Items.Count > 0 Then
 			cnvExec.Enabled = 1
@@ -1189,7 +1193,7 @@ LABEL1:
             If bpos <= 0 Then GoTo SKIP_RXT
             Dim lenOfPath As Integer = Len(srcFileName.Text)
             For cntOfPath = lenOfPath To 1 Step -1
-                Dim c1 As Integer
+                Dim c1 As String
                 c1 = Mid(srcFileName.Text, cntOfPath, 1)
                 If c1 = "\" Then
                     Exit For

@@ -67,7 +67,7 @@ Module Module1
 	Public Const SW_SHOWDEFAULT As Short = 10
 	Public Const SW_MAX As Short = 10
 	Public Const CREATE_SUSPENDED As Integer = &H4
-	Public Const INFINITE As Integer = &HFFFF
+	Public Const INFINITE As Integer = &HFFFFFFFF
 	Public StartUp As STARTUPINFO
 	Public ProssIF As PROCESS_INFORMATION
 	Public sNULL As String
