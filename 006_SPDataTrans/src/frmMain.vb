@@ -10,6 +10,7 @@ Public Class frmMain
         ' closes normally.
         Me.Hide()
         fEx.ShowDialog()
+        fEx.Dispose()
         Me.Show()
 
     End Sub
@@ -18,6 +19,7 @@ Public Class frmMain
         Dim f As New frmImport
         Me.Hide()
         f.ShowDialog()
+        f.Dispose()
         Me.Show()
     End Sub
 
