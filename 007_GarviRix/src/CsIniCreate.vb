@@ -7,8 +7,10 @@ Public Class CsIniCreate
     '***************************************
     Property INIFILE As String
         Get
-            P_INIFILE = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData)
-            P_INIFILE += MDSystem.G_INI_PATH & "\" & MDSystem.G_INI_NAME
+            If String.IsNullOrEmpty(P_INIFILE) Then
+                P_INIFILE = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData)
+                P_INIFILE += MDSystem.G_INI_PATH & "\" & MDSystem.G_INI_NAME
+            End If
             Return P_INIFILE
         End Get
 
