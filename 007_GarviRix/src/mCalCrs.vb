@@ -1480,7 +1480,7 @@ Public Class mCalCrs
         Dim pntStart As Vector
         Dim pntEnd As Vector
         ' With equal radii the ellipse is a circle and one arc is returned. When the start and end
-        ' unit vectors have a near-zero cross product, m_vt1 is set to REAL_MAX in both
+        ' unit vectors have a near-zero cross product and point the same way, m_vt1 is set to REAL_MAX in both
         ' coordinates, which kVecCalcEllipseToArc reads as a closed circle.
         If (a - b) < NERZERO6 Then ' // 円の部分のチェック
             thetaSeg = thetaStart + thetaAxis
@@ -1489,7 +1489,7 @@ Public Class mCalCrs
             thetaSeg = thetaEnd + thetaAxis
             _arcSeg(0).m_vt1.X = Math.Cos(thetaSeg)
             _arcSeg(0).m_vt1.Y = Math.Sin(thetaSeg)
-            If (Math.Abs(kVecCalcExtPrd(_arcSeg(0).m_vt0, _arcSeg(0).m_vt1)) < NERZERO6) Then
+            If (Math.Abs(kVecCalcExtPrd(_arcSeg(0).m_vt0, _arcSeg(0).m_vt1)) < NERZERO6) And (kVecCalcInnPrd(_arcSeg(0).m_vt0, _arcSeg(0).m_vt1) > 0) Then
                 pntS = _kVecCalcMulVec(a, _arcSeg(0).m_vt0)
                 _arcSeg(0).m_vt0 = _kVecCalcAddVec(pntS, center)
                 _arcSeg(0).m_vt1.X = REAL_MAX
@@ -2083,13 +2083,9 @@ BPllCTS:
         If (Math.Abs(sq) <= NERZERO6) Then
             Select Case (j)
                 Case 1
-                    crossP(count).X = c22
-                    crossP(count).Y = 0.0#
-                    count = count + 1
+                    Call veSetData(j, c22, g1, g2, count, crossP)
                 Case 2
-                    crossP(count).X = 0.0#
-                    crossP(count).Y = c22
-                    count = count + 1
+                    Call veSetData(j, c22, g1, g2, count, crossP)
                 Case Else
             End Select
         ElseIf (sq > NERZERO6) Then
@@ -2131,7 +2127,7 @@ BPllCTS:
             '/*  Ｘが１つの解を持つ場合 */
             If (Math.Abs(q1) > NERZERO6) Then
                 d3 = veAnsY1(xa1, p1, q1, d1, d2)
-                If (Math.Abs(xa1 / lr * xa1 / lr + d3 / sr * d3 / sr) < NERZERO6) Then
+                If (Math.Abs(xa1 / lr * xa1 / lr + d3 / sr * d3 / sr - 1) < NERZERO6) Then
                     crossP(count).X = xa1
                     crossP(count).Y = d3
                     count = count + 1
@@ -2194,7 +2190,7 @@ BPllCTS:
             '/*  Ｘが１つの解を持つ場合 */
             If (Math.Abs(q1 + (q2 * xa1)) > NERZERO6) Then
                 d3 = veAnsY1(xa1, p1, q1 + (q2 * xa1), d1, d2)
-                If (Math.Abs(xa1 / lr * xa1 / lr + d3 / sr * d3 / sr) < NERZERO6) Then
+                If (Math.Abs(xa1 / lr * xa1 / lr + d3 / sr * d3 / sr - 1) < NERZERO6) Then
                     crossP(count).X = xa1
                     crossP(count).Y = d3
                     count = count + 1
@@ -2206,7 +2202,7 @@ BPllCTS:
             xa(1) = xa1 - Math.Sqrt(dd) / 2.0#
             k = 0
             Do
-                If (Math.Abs(q1 + (q2 * xa1)) > NERZERO6) Then
+                If (Math.Abs(q1 + (q2 * xa(k))) > NERZERO6) Then
                     d3 = veAnsY1(xa(k), p1, q1 + (q2 * xa(k)), d1, d2)
                     '/*  たしかめ  */
                     If (Math.Abs(xa(k) / lr * xa(k) / lr + d3 / sr * d3 / sr - 1) < NERZERO6) Then
@@ -2534,13 +2530,15 @@ BPllCTS:
         Dim res As Vector
         Dim rc As Double
         Dim wE1 As CMxEarc
+        Dim wE2 As CMxEarc
         Dim kmm As Double
         Dim wpt As Vector
 
         wE1 = earc1
+        wE2 = earc2
         ' The larger minor radius is brought into the range 10 to 100 by repeated factors of 0.1
-        ' or 10. Only radii change, and cnt counts the steps so they can be undone. Example: 2500
-        ' takes two steps, to 25.
+        ' or 10. The radii change here and the centre offset below, and cnt counts the steps so
+        ' they can be undone. Example: 2500 takes two steps, to 25.
         If earc1.m_dRs >= earc2.m_dRs Then rms = earc1.m_dRs Else rms = earc2.m_dRs
         If ((rms > 100.0) Or (rms < 10)) Then
             If rms > 100.0 Then
@@ -2562,7 +2560,7 @@ BPllCTS:
             Loop
             ' When the centres coincide, ellipse 2 is shifted along X by one hundredth of its
             ' minor radius before solving.
-            If (ret <> 0) Then earc2.m_vtc.X += earc2.m_dRs / 100.0
+            If (ret <> 0) Then earc2.m_vtc.X += wE2.m_dRs / 100.0
         Else
             If (ret <> 0) Then earc2.m_vtc.X += earc2.m_dRs / 100.0
         End If
@@ -2574,6 +2572,10 @@ BPllCTS:
 
         ll = wpt.X
         mm = wpt.Y
+        For iu = 0 To cnt - 1
+            ll *= kmm
+            mm *= kmm
+        Next
         rml = earc1.m_dRl
         rms = earc1.m_dRs
         thetha = earc2.m_dAngle - earc1.m_dAngle
@@ -2701,7 +2703,7 @@ BPllCTS:
                     pk.Earc = earc1
                     pk.ckType = 5
                     Dim pl As New CMxEnt
-                    pl.Earc = earc2
+                    pl.Earc = wE2
                     pl.ckType = 5
                     If (veCrossEarc(pk, pl, collem(i))) Then
 
@@ -2841,7 +2843,7 @@ BPN10:
 
             vs1 = drcp
             ' The two tangent lines are intersected to give the next estimate.
-            If Not kVecCalcCrossLinLinPnt(vs1, vp(0), dsp(0), vp(1), dsp(1)) Then
+            If Not kVecCalcCrossLinLinPnt(vp(0), dsp(0), vp(1), dsp(1), vs1) Then
 
                 ' With parallel tangents, a point already on both ellipses ends the search with
                 ' False. Otherwise the estimate moves onto the nearest point of ellipse 0, or onto
