@@ -516,6 +516,7 @@ Public Class mCalTgn
 				fl0 = fgGetValDistNear(pcEnt0, work1(i), emit_p00, pout0, all_movement)
 				' search vtT1 -> work1[i]
 				fl1 = fgGetValDistNear(pcEnt1, work1(i), emit_p01, pout1, all_movement)
+				cnt = 0
 
 				' Each pass projects the centre onto both entities, using the branch (0 near, 1
 				' far) fixed by fl0 and fl1. It then moves the centre to where both dR offsets
@@ -1011,7 +1012,9 @@ Public Class mCalTgn
 			Dim work1(3) As Vector
 			n = m
 			m += kVecCalcCrossLnCr(pOrg, Math.Abs(bigr - r), pLine, work1)
-			carcX3(n) = work1(n)
+			For k As Integer = n To m - 1
+				carcX3(k) = work1(k - n)
+			Next k
 		Else
 			m = kVecCalcCrossLnCr(pOrg, Math.Abs(bigr - r), pLine, carcX3)
 		End If
