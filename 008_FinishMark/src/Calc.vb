@@ -1,6 +1,6 @@
 Module Calc
     Public Const TOO_SML As Double = 0.000001
-    Public Const PI As Double = 3.14159265358973
+    Public Const PI As Double = Math.PI
     ''' <summary>
     ''' Absolute tolerance used for lengths, squared lengths, cross products and coordinates alike,
     ''' so it does not scale with drawing size.
@@ -788,6 +788,8 @@ Module Calc
                 sysVclcEarcAxisOrg(tPnt(i), lpRefP(i), o(0), sine, cosin)
             Next i
 
+            refP0 = lpRefP(0)
+            refP1 = lpRefP(1)
             fgCalcCommonPt = True
             Exit Function
         End If
@@ -809,6 +811,8 @@ Module Calc
                 sysVclcEarcAxisOrg(lpWork1, lpRefP(0), o(i), sine, cosin)
 
                 sysVclcEarcAxisOrg(tPnt(i), lpRefP(1), o(i), sine, cosin)
+                refP0 = lpRefP(0)
+                refP1 = lpRefP(1)
                 fgCalcCommonPt = True
                 Exit Function
             End If
@@ -918,6 +922,8 @@ Module Calc
                 If Calc.fgCalcCommonPt(lpEnt(0), lpEnt(1), refP0, refP1, mode) = False Then
                     Return False
                 Else
+                    sp = refP0
+                    ep = refP1
                     Return True
                 End If
 
@@ -953,7 +959,7 @@ Module Calc
             If y >= 0.0 Then
                 tw = PI * 0.5
             Else
-                tw = -PI * 0.5
+                tw = PI * 1.5
             End If
         ElseIf y = 0.0 Then
             If x >= 0.0 Then
