@@ -950,6 +950,7 @@ ByVal r1 As Double, ByVal r2 As Double) As Double
         dLen = _kVecCalcPerLin(pPnt(0), pPnt(1), pCentPnt, rvecp)
         sint = Math.Sin(rot)
         cost = Math.Cos(rot)
+        kVecCalcEarcAxisRot(pPnt(1), rspnt(1), pCentPnt, sint, cost)
         For i As Integer = 0 To 1
             kVecCalcEarcAxisRot(pPnt(i), rspnt(i), pCentPnt, sint, cost)
             rvecp = _kVecCalcSubVec(rspnt(1), rspnt(0))
@@ -993,7 +994,7 @@ ByVal r1 As Double, ByVal r2 As Double) As Double
                 If Math.Abs(line_dh) < NERZERO6 Then
                     If Math.Abs(yLen - rspnt(1).Y) < NERZERO6 Then
                         lp = 1
-                        lpCrossPnt(0).X = yLen
+                        lpCrossPnt(0).X = 0
                         lpCrossPnt(0).Y = rspnt(1).Y
                     Else
                         lpCrossPnt(0).X = xLen / yLen * Math.Sqrt((yLen + rspnt(1).Y) * (yLen - rspnt(1).Y))
@@ -1004,7 +1005,7 @@ ByVal r1 As Double, ByVal r2 As Double) As Double
                 ElseIf Math.Abs(line_dv) < NERZERO6 Then
                     If Math.Abs(xLen - rspnt(1).X) < NERZERO6 Then
                         lp = 1
-                        lpCrossPnt(0).Y = xLen
+                        lpCrossPnt(0).Y = 0
                         lpCrossPnt(0).X = rspnt(1).X
                     Else
                         lpCrossPnt(0).Y = yLen / xLen * Math.Sqrt((xLen + rspnt(1).X) * (xLen - rspnt(1).X))
@@ -1568,9 +1569,9 @@ ByVal r1 As Double, ByVal r2 As Double) As Double
             ix += 1
             If a(2) < 0.0 Then
                 If hitp.X > 0 Then
-                    pELp(1).X = Math.Sqrt(Math.Abs(a(2) / d))
+                    pELp(1).X = Math.Sqrt(-a(2) / (d * d))
                 Else
-                    pELp(1).X = -Math.Sqrt(Math.Abs(a(2) / d))
+                    pELp(1).X = -Math.Sqrt(-a(2) / (d * d))
                 End If
                 If (Math.Abs(pELp(1).X) < NERZERO4) Then
                     pELp(1).Y = r2
@@ -1591,9 +1592,9 @@ ByVal r1 As Double, ByVal r2 As Double) As Double
             If 1.0 - ret(0) * ret(0) / r1 / r1 > 0.0 Then
                 pELp(1).X = ret(0)
                 If (hitp.Y > 0.0) Then
-                    pELp(1).Y = r2 * Math.Sqrt(Math.Abs(ret(0)))
+                    pELp(1).Y = r2 * Math.Sqrt(1.0 - ret(0) * ret(0) / r1 / r1)
                 Else
-                    pELp(1).Y = -r2 * Math.Sqrt(Math.Abs(ret(0)))
+                    pELp(1).Y = -r2 * Math.Sqrt(1.0 - ret(0) * ret(0) / r1 / r1)
                 End If
                 ix += 1
             End If
@@ -1738,7 +1739,7 @@ ByVal r1 As Double, ByVal r2 As Double) As Double
             ep.Y = ent.Line.m_vts1.Y
         End If
 
-        cf = _kVecCalcSubVec(sp, ep)
+        cf = _kVecCalcSubVec(ep, sp)
         a = _hypot(cf.X, cf.Y)
         ' a is the length per division: length 10 in 4 parts gives 2.5. divCount - 1 points are
         ' written, so point() needs at least that many elements.
