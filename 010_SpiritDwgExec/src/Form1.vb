@@ -5,7 +5,7 @@ Friend Class Form1
     End Sub
 
     Private Sub Dir1_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Dir1.Change
-        ' Resume Next continues at Exit Sub, so a failing path leaves the file list as it was.
+        ' On a failing path the folder box is set back to the folder the file list still shows.
         On Error GoTo Dir1_Error
 
         File1.Path = Dir1.Path
@@ -14,6 +14,7 @@ Friend Class Form1
 
 Dir1_Error:
 
+        Dir1.Path = File1.Path
         Resume Next
 
     End Sub
