@@ -4,7 +4,7 @@ Imports VB = Microsoft.VisualBasic
 Imports Microsoft.Win32
 Imports System.threading
 Friend Module Module1
-    Private Declare Function ShowWindow Lib "user32" (ByVal hwnd As Long, ByVal nCmdShow As Long) As Long
+    Private Declare Function ShowWindow Lib "user32" (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
     'シェルを実行
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
     'ウィンドウが閉じられているかどうかの判定関数の引数定数
@@ -101,7 +101,11 @@ Friend Module Module1
         End If
 
         'オブジェクト(CADインスタンス)を取得
-        If Spirit Is Nothing Then Spirit = GetObject(, "MDrafWin.Application")
+        Try
+            If Spirit Is Nothing Then Spirit = GetObject(, "MDrafWin.Application")
+        Catch ex As Exception
+            Spirit = Nothing
+        End Try
         'M-Draf Spirit起動していない
         If Spirit Is Nothing Then
             MsgBox("M-Draf Spiritを起動できません。プログラムを終了します。", MsgBoxStyle.Critical, "SpiritDwgExec")
@@ -113,8 +117,11 @@ Friend Module Module1
         ' Brings the CAD window to the front by its caption before the file is opened.
         AppActivate(Spirit.Caption)
         Dim dummy As Boolean
-        ' The command line is passed unquoted, and the returned result is discarded.
+        ' The command line is passed as it is, and a failed open is reported to the user.
         dummy = Spirit.OpenFile(Command_Spirit)
+        If Not dummy Then
+            MsgBox("ファイルを開けません。プログラムを終了します。", MsgBoxStyle.Critical, "SpiritDwgExec")
+        End If
         Spirit = Nothing
         End
     End Sub
