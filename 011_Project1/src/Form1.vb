@@ -84,7 +84,9 @@ Friend Class Form1
                 l = 1
             End If
             'output file分離
-            If d(l).StartsWith("""") And d(l).EndsWith("""") Then
+            If l >= d.Length Then
+                outfile = ""
+            ElseIf d(l).StartsWith("""") And d(l).EndsWith("""") Then
                 outfile = d(l).Substring(1, d(l).Length - 2)
             ElseIf d(l).StartsWith("""") And Not d(l).EndsWith("""") Then
                 outfile = ""
