@@ -114,8 +114,6 @@ Partial Friend Class WeldingSymbol
                           kx, ky + 5 * joge * Bai)
         nEnt(ec) = n
         ec += 1
-        nEnt(ec) = n
-        ec += 1
 
         'Line　矢印側3
         n = DbObj.putLine(kx, ky,
