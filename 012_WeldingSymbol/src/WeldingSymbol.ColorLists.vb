@@ -91,6 +91,7 @@ Partial Friend Class WeldingSymbol
                 Dim br As New SolidBrush(Color.FromArgb(0, 255, 0))
                 e.Graphics.FillRectangle(br, brushRect)
                 e.Graphics.DrawRectangle(Pens.Black, brushRect)
+                br.Dispose()
             Case 3
                 e.Graphics.FillRectangle(Brushes.Yellow, brushRect)
                 e.Graphics.DrawRectangle(Pens.Black, brushRect)
@@ -323,6 +324,7 @@ Partial Friend Class WeldingSymbol
                 e.Graphics.DrawString(ColorSelect, sysFont, Brushes.Black, _
                               e.Bounds.X + 1, e.Bounds.Y + 1) ' 文字の座標が矩形の左上になります。
                 sysFont.Dispose()   ' 解放するのを忘れない
+                drawformat.Dispose()
         End Select
 
         ' This covers every index above 16, which in practice is the single "選択色" entry. It always
@@ -386,6 +388,7 @@ Partial Friend Class WeldingSymbol
                 Dim br As New SolidBrush(Color.FromArgb(0, 255, 0))
                 e.Graphics.FillRectangle(br, brushRect)
                 e.Graphics.DrawRectangle(Pens.Black, brushRect)
+                br.Dispose()
             Case 3
                 e.Graphics.FillRectangle(Brushes.Yellow, brushRect)
                 e.Graphics.DrawRectangle(Pens.Black, brushRect)
@@ -608,6 +611,7 @@ Partial Friend Class WeldingSymbol
                 e.Graphics.DrawString(ColorSelect, sysFont, Brushes.Black, _
                               e.Bounds.X + 1, e.Bounds.Y + 1) ' 文字の座標が矩形の左上になります。
                 sysFont.Dispose()   ' 解放するのを忘れない
+                drawformat.Dispose()
         End Select
 
         ' The extra entry shows CL_17_Kigou. A value above 16 is reduced by 16 first; for example,
