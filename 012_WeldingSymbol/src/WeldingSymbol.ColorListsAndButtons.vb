@@ -38,6 +38,7 @@ Partial Friend Class WeldingSymbol
                 Dim MyBrush As SolidBrush = New SolidBrush(Color.FromArgb(0, 255, 0))
                 e.Graphics.FillRectangle(MyBrush, rect)
                 e.Graphics.DrawRectangle(Pens.Black, rect)
+                MyBrush.Dispose()
             Case 3 : e.Graphics.FillRectangle(Brushes.Yellow, rect)
                 e.Graphics.DrawRectangle(Pens.Black, rect)
             Case 4 : e.Graphics.FillRectangle(Brushes.Blue, rect)
