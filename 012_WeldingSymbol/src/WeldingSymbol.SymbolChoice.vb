@@ -789,6 +789,7 @@ Partial Friend Class WeldingSymbol
     End Sub
 
     Private Sub _Btn_Sita_kigo_2_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+        Btn_Sita_Kigo_Before()
         Sita_kigo_No = 2
         _Btn_Sita_2.Visible = True
 
