@@ -529,11 +529,12 @@ Partial Class WeldingSymbol
         End With
 
         'アプリケーションオブジェクト取得
-        On Error GoTo EndOfLine
+        On Error Resume Next
         AppObj = GetAppObj()
         AppObj.Visible = True
         Dim DocObj
         DocObj = AppObj.ActiveDocument
+        On Error GoTo EndOfLine
 
         ' HWND_TOPMOST with SWP_NOSIZE and SWP_NOMOVE keeps the dialog above other
         ' windows without changing size or place. The zero coordinates are ignored.
