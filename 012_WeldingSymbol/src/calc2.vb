@@ -151,7 +151,7 @@ Module calc2
         '                      p2: 線分の終点
         '                      cp: 点
         '             出力: bln:判定許可フラグ
-        If ((p1.x - cp.x) * (p2.x - cp.x) <= TOO_SML And (p1.y - cp.y) * (p2.y - cp.y) <= 1000000.0) Then
+        If ((p1.x - cp.x) * (p2.x - cp.x) <= TOO_SML And (p1.y - cp.y) * (p2.y - cp.y) <= TOO_SML) Then
             Return True
         Else
             Return False
@@ -366,7 +366,7 @@ Module calc2
         v2 = mdsVclcSubVec(p2(0), p2(1))
         len2 = mdsVclcVecLeng(v2)
         cs = sysVclcCalcInnPrd(v1, v2) / (len1 * len2)     'ベクトルv1とv2のコサイン
-        If Math.Abs(Math.Abs(cs) - 1.0) < 0 Then
+        If Math.Abs(Math.Abs(cs) - 1.0) < TOO_SML Then
             ' 平行線はエラーになります。
             Return False
         End If
@@ -393,7 +393,7 @@ Module calc2
         v0 = mdsVclcAddVec(v1, v2)
         dst = mdsVclcVecLeng(v0)				'内角の２等分線のベクトル
         '+ v1, v2 がコリネア
-        If Math.Abs(dst) < 0 Then
+        If Math.Abs(dst) < TOO_SML Then
             Return False
         End If
         '-
@@ -453,7 +453,7 @@ Module calc2
         c2 = sysVclcCalcExtPrd(p2(1), p2(0))
 
         det = a1 * b2 - b1 * a2
-        If Math.Abs(det) < 0 Then
+        If Math.Abs(det) < TOO_SML Then
             'det = 0 場合は、平行線などの有り得る
             For i = 0 To 1
                 For j = 0 To 1
@@ -462,12 +462,12 @@ Module calc2
                     v0 = mdsVclcSubVec(p2(j), p1(i))
                     det = mdsVclcVecLeng(v0)
 
-                    If Math.Abs(det) < 0 Then
+                    If Math.Abs(det) < TOO_SML Then
                         Dim v11 As Vector
                         Dim v22 As Vector
                         v11 = mdsVclcSubVec(p2(1 - j), p1(1 - i))
                         det = mdsVclcVecLeng(v11)
-                        If Math.Abs(det) < 0 Then
+                        If Math.Abs(det) < TOO_SML Then
                             '   p2 == p1　の場合
                             Return False
                         End If
@@ -486,12 +486,12 @@ Module calc2
             Return False
         Else
 
-            If Math.Abs(a1) < 0 Then a1 = 0
-            If Math.Abs(b1) < 0 Then b1 = 0
-            If Math.Abs(c1) < 0 Then c1 = 0
-            If Math.Abs(a2) < 0 Then a2 = 0
-            If Math.Abs(b2) < 0 Then b2 = 0
-            If Math.Abs(c2) < 0 Then c2 = 0
+            If Math.Abs(a1) < TOO_SML Then a1 = 0
+            If Math.Abs(b1) < TOO_SML Then b1 = 0
+            If Math.Abs(c1) < TOO_SML Then c1 = 0
+            If Math.Abs(a2) < TOO_SML Then a2 = 0
+            If Math.Abs(b2) < TOO_SML Then b2 = 0
+            If Math.Abs(c2) < TOO_SML Then c2 = 0
             ' cramer deteminate法則
             rp.x = (c2 * b1 - c1 * b2) / det
             rp.y = (c1 * a2 - c2 * a1) / det
@@ -749,7 +749,8 @@ Module calc2
                 cp = Ent.EntArc.cp
                 sp = Ent.EntArc.sp
                 ep = Ent.EntArc.ep
-                r1 = (r2 = Ent.EntArc.r)
+                r2 = Ent.EntArc.r
+                r1 = r2
                 ' Clockwise arcs get their ends swapped, so sp→ep always runs counterclockwise.
                 If Ent.EntArc.flag <> 1 Then
                     Call mdsVclcSwapVec(sp, ep)
@@ -757,9 +758,12 @@ Module calc2
                 rt = 0
             Case 3 ' Circle
                 cp = Ent.EntCirc.cp
-                r1 = (r2 = Ent.EntCirc.r)
-                sp.x = (ep.x = cp.x + r1)
-                sp.y = (ep.y = cp.y)
+                r2 = Ent.EntCirc.r
+                r1 = r2
+                ep.x = cp.x + r1
+                sp.x = ep.x
+                ep.y = cp.y
+                sp.y = ep.y
                 rt = 0
             Case Else
         End Select
@@ -792,14 +796,14 @@ Module calc2
         ' 	直線に垂直方向の長さ(sLen) 
         ' 出：原座標の弧の中の接点(lpTanPnt)
         ' Version:2.0				'
-        If (Math.Abs(lpcOnPnt.x) < 0) Then
+        If (Math.Abs(lpcOnPnt.x) < TOO_SML) Then
             lpTanPnt.x = lLen
             If (lpcOnPnt.y > 0) Then
                 lpTanPnt.y = sLen
             Else
                 lpTanPnt.y = -sLen
             End If
-        ElseIf (Math.Abs(lpcOnPnt.y) < 0) Then
+        ElseIf (Math.Abs(lpcOnPnt.y) < TOO_SML) Then
             lpTanPnt.y = sLen
             If (lpcOnPnt.x > 0) Then
                 lpTanPnt.x = lLen
@@ -856,9 +860,9 @@ Module calc2
             fgGetElpsData(enty(i), cp(i), sp(i), ep(i), r1(i), r2(i), rt(i))
         Next i
         ' 計算　元素が同じ場合までのパラメータを初期化する
-        If Math.Abs(r1(0) - r2(0)) < 0 And Math.Abs(r1(1) - r2(1)) < 0 Then
+        If Math.Abs(r1(0) - r2(0)) < TOO_SML And Math.Abs(r1(1) - r2(1)) < TOO_SML Then
             '両方の元素が円の場合　有効なパラメータを計算できない
-            If Math.Abs(cp(0).x - cp(1).x) < 0 And Math.Abs(cp(0).y - cp(1).y) < 0 Then
+            If Math.Abs(cp(0).x - cp(1).x) < TOO_SML And Math.Abs(cp(0).y - cp(1).y) < TOO_SML Then
                 Return False
             End If
         End If
@@ -866,7 +870,7 @@ Module calc2
         distN = sysVclcCalcDistNear(enty(1), cp(0), refP(0), TanP(0), d1)
         '	cp[1] から enty[0] までの距離計算
         distN = sysVclcCalcDistNear(enty(0), cp(1), refP(1), TanP(1), d1)
-        If Math.Abs(TanP(0).x - TanP(1).x) < 0 And Math.Abs(TanP(0).y - TanP(1).y) < 0 Then
+        If Math.Abs(TanP(0).x - TanP(1).x) < TOO_SML And Math.Abs(TanP(0).y - TanP(1).y) < TOO_SML Then
             '条件：cp[0],cp[1]共通の接点が許されない
             If mode = 0 Then
                 Return False '交点無し
@@ -883,6 +887,8 @@ Module calc2
             For i = 0 To 1
                 Call sysVclcEarcAxisOrg(TanP(i), refP(i), cp(0), sine, cosin)
             Next i
+            refP0 = refP(0)
+            refP1 = refP(1)
             Return True
         End If
 
@@ -894,11 +900,13 @@ Module calc2
             ' The expression is b²x² + a²y² − a²b². It is zero on the ellipse, negative inside and
             ' positive outside.
             distN = r2(i) * r2(i) * rotP.x * rotP.x + r1(i) * r1(i) * rotP.y * rotP.y - r1(i) * r1(i) * r2(i) * r2(i)
-            If (Math.Abs(distN) < 0) Then
+            If (Math.Abs(distN) < TOO_SML) Then
                 ' 垂直の内軸(垂線から長さ，水平側の長さより大きい）の椭円線かの条件は斜視点
                 Call sysVclcTouchOval(rotP, TanP(i), r1(i), r2(i))
                 Call sysVclcEarcAxisOrg(rotP, refP(0), cp(i), sine, cosin)
                 Call sysVclcEarcAxisOrg(TanP(i), refP(1), cp(i), sine, cosin)
+                refP0 = refP(0)
+                refP1 = refP(1)
                 Return True
             End If
         Next i
@@ -983,7 +991,7 @@ Module calc2
             End Select
             tmpP(1).x = ts.x
             tmpP(1).y = ts.y
-            If (Math.Abs(tmpP(0).x - rP(0).x) < 0 And Math.Abs(tmpP(0).y - rP(0).y) < 0 And Math.Abs(tmpP(1).x - rP(1).x) < 0 And Math.Abs(tmpP(1).y - rP(1).y) < 0) Then
+            If (Math.Abs(tmpP(0).x - rP(0).x) < TOO_SML And Math.Abs(tmpP(0).y - rP(0).y) < TOO_SML And Math.Abs(tmpP(1).x - rP(1).x) < TOO_SML And Math.Abs(tmpP(1).y - rP(1).y) < TOO_SML) Then
                 Exit Do
             End If
             cnt = cnt + 1
@@ -996,11 +1004,13 @@ Module calc2
         '	the case where cnt < retval :
         If cnt < RT_LIMIT Then  '20はIterative 繁殖の上限(his 78/12/05)
             '	変数	tmpP[0] and tmpP[1]	はすでに変更できた
-            If (Math.Abs(tmpP(0).x - tmpP(1).x) < 0 And Math.Abs(tmpP(0).y - tmpP(1).y) < 0) Then
+            If (Math.Abs(tmpP(0).x - tmpP(1).x) < TOO_SML And Math.Abs(tmpP(0).y - tmpP(1).y) < TOO_SML) Then
                 '	その接点	共通接点(tmpP[0] and	tmpP[1])	これは適したありません
                 If Not fgCalcCommonPt(enty(0), enty(1), refP0, refP1, mode) Then
                     Return 0
                 End If
+                sp = refP0
+                ep = refP1
                 Return 1
             Else
                 sp = tmpP(0)
@@ -1025,7 +1035,7 @@ Module calc2
     End Function   'CalcLine2Tan
 
     ''' <summary>
-    ''' Off the axes, the result falls in [0, 2π), unlike Math.Atan2. (1,−1) gives 2π − π/4 ≈ 5.498,
+    ''' The result falls in [0, 2π), unlike Math.Atan2. (1,−1) gives 2π − π/4 ≈ 5.498,
     ''' and (−1,−1) gives π + π/4 ≈ 3.927. The origin returns 0.
     ''' </summary>
     Public Function CalcAtan(ByRef y As Double, ByRef x As Double) As Double
@@ -1038,7 +1048,7 @@ Module calc2
             If (y >= 0) Then
                 CalcAtan = 1.570796326795
             Else
-                CalcAtan = -1.570796326795
+                CalcAtan = PI * 1.5
             End If
         ElseIf (y = 0) Then
             If (x >= 0) Then
