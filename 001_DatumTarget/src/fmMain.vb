@@ -1523,6 +1523,7 @@ Partial Public Class fmMain
                 Dim BrushC2 As New SolidBrush(Color.FromArgb(0, 255, 0))
                 e.Graphics.FillRectangle(BrushC2, theRectangle)
                 e.Graphics.DrawRectangle(Pens.Black, theRectangle)
+                BrushC2.Dispose()
             Case 3
                 e.Graphics.FillRectangle(Brushes.Yellow, theRectangle)
                 e.Graphics.DrawRectangle(Pens.Black, theRectangle)
@@ -1793,6 +1794,7 @@ Partial Public Class fmMain
                 Dim BrushC2 As New SolidBrush(Color.FromArgb(0, 255, 0))
                 e.Graphics.FillRectangle(BrushC2, theRectangle)
                 e.Graphics.DrawRectangle(Pens.Black, theRectangle)
+                BrushC2.Dispose()
             Case 3
                 e.Graphics.FillRectangle(Brushes.Yellow, theRectangle)
                 e.Graphics.DrawRectangle(Pens.Black, theRectangle)

@@ -1370,6 +1370,7 @@ Public Class fmMain
                 Dim stBrush As New SolidBrush(Color.FromArgb(0, 255, 0))
                 e.Graphics.FillRectangle(stBrush, rect)
                 e.Graphics.DrawRectangle(Pens.Black, rect)
+                stBrush.Dispose()
             Case 3
                 e.Graphics.FillRectangle(Brushes.Yellow, rect)
                 e.Graphics.DrawRectangle(Pens.Black, rect)
@@ -1665,6 +1666,7 @@ Public Class fmMain
                 Dim stBrush As New SolidBrush(Color.FromArgb(0, 255, 0))
                 e.Graphics.FillRectangle(stBrush, rect)
                 e.Graphics.DrawRectangle(Pens.Black, rect)
+                stBrush.Dispose()
             Case 3
                 e.Graphics.FillRectangle(Brushes.Yellow, rect)
                 e.Graphics.DrawRectangle(Pens.Black, rect)
