@@ -58,6 +58,8 @@ Public Class Project1Tests
         Dim gif = NewImage("c.gif", ImageFormat.Gif)
         RunPart(gif & " " & Path.Combine(Dir, "c.bmp"), 60, code)
         Assert.Equal(1, code)
+        RunPart(gif, 30, code)  ' with no output file named, nothing is saved
+        Assert.Equal(1, code)
         Using bmp = Image.FromFile(Path.Combine(Dir, "a.bmp")), jpg = Image.FromFile(Path.Combine(Dir, "b.jpg")),
               src As New Bitmap(gif), back As New Bitmap(Path.Combine(Dir, "c.bmp"))
             Assert.Equal(ImageFormat.Bmp, bmp.RawFormat)

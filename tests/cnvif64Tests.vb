@@ -202,6 +202,11 @@ Public Class cnvif64Tests
         Assert.Empty(Ui.Messages)
         Assert.Equal({"b.mdg"}, f.srcFileList.Items.Cast(Of String))
         Assert.True(f.BtnSetSameDir.Enabled)
+        ' A folder and pattern typed into the name box, then Enter, list that folder.
+        f.srcFileName.Text = src & "\*.mdg"
+        f.GetType().GetMethod("srcFileName_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(src, f.srcDirPath.Text)
+        Assert.Equal({"a.mdg"}, f.srcFileList.Items.Cast(Of String))
     End Sub
 
     <Fact>
