@@ -6,7 +6,7 @@ Public Class CsMdraf
     Private MDRAFCLASS2 As String = "MDSpt04MainClassOLE"
     Private InsertFile As String
     Private F_Wari As Boolean
-    Private Const PI As Double = 3.14159265358973
+    Private Const PI As Double = Math.PI
     Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
     Private Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Integer) As Integer
     Private Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer

@@ -7,7 +7,7 @@ Public Class CsMdraf
     Private Const GWL_HWNDPARENT As Integer = (-8)
     Dim MDRAFCLASS As String
     Dim MDRAFCLASS2 As String
-    Const PI As Double = 3.14159265358973
+    Const PI As Double = Math.PI
 
     Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
     Private Declare Function SetForegroundWindow Lib "user32" Alias "SetForegroundWindow" (ByVal hwnd As Integer) As Integer
