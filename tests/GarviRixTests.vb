@@ -217,6 +217,11 @@ Public Class GarviRixTests
         e.Circ.m_vtc = P(x, y) : e.Circ.m_dR = r
         Return e
     End Function
+    Private Shared Function Oval(x As Double, y As Double, rl As Double, rs As Double, angle As Double) As mVecCalc.CMxEnt
+        Dim e As New mVecCalc.CMxEnt With {.ckType = 4}
+        e.Oval.m_vtc = P(x, y) : e.Oval.m_dRl = rl : e.Oval.m_dRs = rs : e.Oval.m_dAngle = angle
+        Return e
+    End Function
     Private Shared Function S(v As IEnumerable(Of V)) As String
         Return String.Join(" ", v.Select(Function(q) $"({Math.Round(q.X, 3) + 0},{Math.Round(q.Y, 3) + 0})").OrderBy(Function(t) t, StringComparer.Ordinal))
     End Function
@@ -231,6 +236,22 @@ Public Class GarviRixTests
         Assert.Equal(2, g._kCalcCrossVts(Circle(0, 0, 5), Circle(6, 0, 5), c))
         Assert.Equal("(3,-4) (3,4)", S(c.Take(2)))
         Assert.Equal(0, g._kCalcCrossVts(Circle(0, 0, 1), Circle(6, 0, 1), c))
+    End Sub
+
+    <Fact>
+    Public Sub CrossingsWithEllipses()
+        ' x²/16 + y²/4 = 1 against: the circle x² + (y-1)² = 52/3, tangent where y = -1/3 (a double root);
+        ' x²/9 + y²/6.25 = 1 with the same centre, x² = 5.0625; the line (5,0)-(1,3) against x²/23.04 + y²/9 = 1,
+        ' 39.04t² - 40t + 1.96 = 0; a tilted ellipse, its crossings found by bisection.
+        Dim g As New mCalTgn(), c(9) As V
+        Assert.Equal(2, g._kCalcCrossVts(Circle(0, 1, Math.Sqrt(52 / 3)), Oval(0, 0, 4, 2, 0), c))
+        Assert.Equal("(-3.944,-0.333) (3.944,-0.333)", S(c.Take(2)))
+        Assert.Equal(4, g._kCalcCrossVts(Oval(0, 0, 4, 2, 0), Oval(0, 0, 3, 2.5, 0), c))
+        Assert.Equal("(-2.25,-1.654) (-2.25,1.654) (2.25,-1.654) (2.25,1.654)", S(c.Take(4)))
+        Assert.Equal(2, g._kCalcCrossVts(Line(5, 0, 1, 3), Oval(0, 0, 4.8, 3, 0), c))
+        Assert.Equal("(1.108,2.919) (4.794,0.155)", S(c.Take(2)))
+        Assert.Equal(2, g._kCalcCrossVts(Oval(0, 0, 4, 2, 0), Oval(1, 1, 3, 1.5, 0.5), c))
+        Assert.Equal("(-0.239,1.996) (3.366,1.08)", S(c.Take(2)))
     End Sub
 
     <Fact>
@@ -259,6 +280,11 @@ Public Class GarviRixTests
         Assert.True(New mCalTgn()._kCalcTangentCircCT(P(0, 5), P(0.5, -3), Circle(0, -5, 2), t, r))
         Assert.Equal("(0,-3)", S({t}))
         Assert.Equal(8, r, 6)
+        ' Centres on the axes of x²/25 + y²/9 = 1: the normal at (x,y) meets the x axis at 16x/25 and the y axis at -16y/9.
+        Assert.True(New mCalTgn()._kCalcTangentCircCT(P(1, 0), P(1.6, 2.8), Oval(0, 0, 5, 3, 0), t, r))
+        Assert.Equal({1.5625, 2.8498}, {Math.Round(t.X, 4), Math.Round(t.Y, 4)})
+        Assert.True(New mCalTgn()._kCalcTangentCircCT(P(0, 1), P(4.9, -0.6), Oval(0, 0, 5, 3, 0), t, r))
+        Assert.Equal({4.9113, -0.5625}, {Math.Round(t.X, 4), Math.Round(t.Y, 4)})
     End Sub
 
     <Fact>
@@ -272,6 +298,9 @@ Public Class GarviRixTests
         Assert.True(New mCalTgn()._kCalcTangentCircR2T(1.5, P(2, 0), P(0.8, 2.4), Line(-10, 0, 10, 0), Circle(0, 3, 1), t, c))
         Assert.Equal("(2,1.5)", S({c}))
         Assert.Equal({"(2,0)", "(0.8,2.4)"}, t.Take(2).Select(Function(q) S({q})))
+        ' Radius 1 on the line y = -3 and inside the circle r=5: centre (x,-2) with x² + 2² = 4², x = 2√3.
+        Assert.True(New mCalTgn()._kCalcTangentCircR2T(1, P(4.5, -3), P(4.33, -2.5), Line(-10, -3, 10, -3), Circle(0, 0, 5), t, c))
+        Assert.Equal("(3.464,-2)", S({c}))
     End Sub
 
     <Fact>
