@@ -6,7 +6,7 @@ Public Class CsMdraf
     Private MDRAFCLASS2 As String = "MDSpt04MainClassOLE"
     Private InsertFile As String
     Private F_Wari As Boolean
-    Private Const PI As Double = 3.14159265358973
+    Private Const PI As Double = Math.PI
     Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
     Private Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Integer) As Integer
     Private Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
@@ -51,6 +51,7 @@ Public Class CsMdraf
         Else
             sAppPath = CType(RegKey.GetValue("ExecPath"), String)
             If sAppPath Is Nothing Then
+                RegKey.Close()
                 Ret = False
             Else
                 RegKey.Close()
@@ -171,7 +172,11 @@ Public Class CsMdraf
         PropObj = lpProp
         ' False only when the property array could not be read. Any ByRef argument whose item is
         ' absent keeps the caller's value.
-        If Ret <> 1 Then Exit Function
+        If Ret <> 1 Then
+            If System.Runtime.InteropServices.Marshal.IsComObject(AppObj) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(AppObj)
+            AppObj = Nothing
+            Exit Function
+        End If
         For Count = 0 To CInt(PropObj.GetCount) - 1
             '-- 取得
             lpsItem = "" : lpsVal = ""
