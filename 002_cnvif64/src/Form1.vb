@@ -587,7 +587,7 @@ ErrBranch:
 			Exit Sub
 		End If
 		ProcBar64.Maximum = TotalFileCnt
-		cnvExec.Enabled = 0
+		cnvExec.Enabled = False
 		ProcBar64.Visible = True
 		ProcBar64.Value = 0
 		LabelCnv.Visible = True
@@ -644,7 +644,7 @@ NEXT_1:
         Dim chkDir As String
         chkDir = Me.dstDirPath.Text
         checkAndMakeDir(chkDir)
-        cnvExec.Enabled = 0
+        cnvExec.Enabled = False
         If ChkRelPath.CheckState = 0 Then
             ConvSrcFileList()
         Else
@@ -657,7 +657,7 @@ NEXT_1:
                 Dim ExistMsg As String
                 ExistMsg = "変換対象ファイルが見つかりませんでした。変換元フォルダを確認してください。"
                 MsgBox(ExistMsg)
-                cnvExec.Enabled = 1
+                cnvExec.Enabled = True
                 Exit Sub
             End If
             ConvRelFolder()
@@ -679,7 +679,7 @@ NEXT_1:
                 Form5.Show()
             Catch ex As System.Exception
                 msgdata = "変換履歴ファイルの読込みに失敗しました。 (" + filename + ")"
-                res = MsgBox(msgdata, 48, "M-Draf データコンバータ")
+                res = MsgBox(msgdata, vbExclamation, "M-Draf データコンバータ")
                 DiskSpace.Text = getFreeSpaceStr(dstDirPath.Text)
             End Try
         End If
@@ -1059,7 +1059,7 @@ Form1_End:
         dxfParam.Enabled = True
         refCheck.Enabled = True
         CnvMode = 1
-        cnvExec.Enabled = 0
+        cnvExec.Enabled = False
         ChkRelPath.CheckState = 0
         Dim res64 As Boolean
         res64 = CheckResource()
@@ -1175,9 +1175,9 @@ LABEL1:
 		If ii < 0 Then Exit Sub
 		srcFileName.Text = srcFileList.Items(ii)
 		If srcFileList.Items.Count > 0 Then
-			cnvExec.Enabled = 1
+			cnvExec.Enabled = True
 		Else
-			cnvExec.Enabled = 0
+			cnvExec.Enabled = False
 		End If
 	End Sub
 	
@@ -1255,7 +1255,7 @@ EXIT_F2:
             Form5.Show()
         Catch ex As System.Exception
             msgdata = "変換履歴ファイルの読込みに失敗しました。 (" + filename + ")"
-            res = MsgBox(msgdata, 48, "M-Draf データコンバータ")
+            res = MsgBox(msgdata, vbExclamation, "M-Draf データコンバータ")
             DiskSpace.Text = getFreeSpaceStr(dstDirPath.Text)
         End Try
 

@@ -21,7 +21,7 @@ Friend Class Form3
             ' Names are compared case-insensitively, so "A.AP" and "a.ap" count as the same file
             ' as dstFile.
             If (StrConv(dstFile, vbUpperCase) = StrConv(newFileName.Text, vbUpperCase)) Then
-                msgRet = MsgBox("ファイル名が同一です。", 48 + 0, "M-Draf データコンバータ")
+                msgRet = MsgBox("ファイル名が同一です。", vbExclamation, "M-Draf データコンバータ")
                 Exit Sub
 
             Else
@@ -30,7 +30,7 @@ Friend Class Form3
                 tempDstFile = dstPath & newFileName.Text & dstLayName
                 If System.IO.File.Exists(tempDstFile) Then
                     errMsg = tempDstFile & " は存在します。" & vbNewLine & "変換先ファイル名を変更して下さい。"
-                    msgRet = MsgBox(errMsg, 48 + 0, "M-Draf データコンバータ")
+                    msgRet = MsgBox(errMsg, vbExclamation, "M-Draf データコンバータ")
                     Exit Sub
                 End If
                 ' dstFile changes only after both checks pass. On any early exit it keeps its old
@@ -50,7 +50,7 @@ Friend Class Form3
             End If
 
             If (StrConv(dstFile, vbUpperCase) = StrConv(newFileName.Text, vbUpperCase)) Then
-                msgRet = MsgBox("ファイル名が同一です。", 48 + 0, "M-Draf データコンバータ")
+                msgRet = MsgBox("ファイル名が同一です。", vbExclamation, "M-Draf データコンバータ")
                 Exit Sub
             End If
 
@@ -68,7 +68,7 @@ Friend Class Form3
             ' sends it to FileErr.
             If Dir(dstPath & newFileName.Text) <> "" Then
                 errMsg = dstPath & newFileName.Text & " は存在します。" & vbNewLine & "変換先ファイル名を変更して下さい。"
-                msgRet = MsgBox(errMsg, 48 + 0, "M-Draf データコンバータ")
+                msgRet = MsgBox(errMsg, vbExclamation, "M-Draf データコンバータ")
                 Exit Sub
             End If
 
@@ -92,7 +92,7 @@ Friend Class Form3
 
 FileErr:
         errMsg = "ファイル名が正しくありません。"
-        msgRet = MsgBox(errMsg, 48 + 0, "M-Draf データコンバータ")
+        msgRet = MsgBox(errMsg, vbExclamation, "M-Draf データコンバータ")
     End Sub
 
     ''' <summary>

@@ -141,7 +141,7 @@ DrvErr:
         ' dxfParamFile is set only when the file exists. Otherwise the previous value stays.
         If Dir(safeFile) = "" Then
             errRw = prmDxfFile.Text & " は存在しません。"
-            errMsg = MsgBox(errRw, 48 + 0, "M-Draf データコンバータ")
+            errMsg = MsgBox(errRw, vbExclamation, "M-Draf データコンバータ")
             Exit Sub
         End If
 
@@ -167,7 +167,7 @@ Form4_Err:
             errRw = "パラメータファイルがオープンできません。"
         End If
 
-        errMsg = MsgBox(errRw, 48 + 0, "M-Draf データコンバータ")
+        errMsg = MsgBox(errRw, vbExclamation, "M-Draf データコンバータ")
 
     End Sub
 
