@@ -109,8 +109,15 @@ Public Class Project1Tests
         GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
     End Sub
 
-    ' Types file into the open-file dialog's name box and presses Open.
+    ' Types file into the open-file dialog's name box and presses Open. Mono's dialog first makes
+    ' thumbnails of the folder's images on a thread that holds a lock while it waits for this thread,
+    ' and Open takes that lock: its messages are run for a second so that it ends first.
     Private Shared Sub Choose(dialog As Form, file As String)
+        Dim sw = Stopwatch.StartNew()
+        Do While sw.ElapsedMilliseconds < 1000
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
         dialog.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
         dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
     End Sub
