@@ -51,8 +51,8 @@ Public Class cnvif64Tests
         Return f
     End Function
 
-    Private Shared Sub Handle(f As Form, handler As String)
-        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    Private Shared Sub Handle(f As Form, handler As String, Optional e As EventArgs = Nothing)
+        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, If(e, EventArgs.Empty)})
     End Sub
 
     <Fact>
@@ -204,7 +204,7 @@ Public Class cnvif64Tests
         Assert.True(f.BtnSetSameDir.Enabled)
         ' A folder and pattern typed into the name box, then Enter, list that folder.
         f.srcFileName.Text = src & "\*.mdg"
-        f.GetType().GetMethod("srcFileName_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, New KeyEventArgs(Keys.Enter)})
+        Handle(f, "srcFileName_KeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(src, f.srcDirPath.Text)
         Assert.Equal({"a.mdg"}, f.srcFileList.Items.Cast(Of String))
     End Sub

@@ -50,11 +50,10 @@ Public Class CsMdraf
             Ret = False
         Else
             sAppPath = CType(RegKey.GetValue("ExecPath"), String)
+            RegKey.Close()
             If sAppPath Is Nothing Then
-                RegKey.Close()
                 Ret = False
             Else
-                RegKey.Close()
                 sAppPath = sAppPath & "\MDrafSpr64.exe"
                 '存在チェック
                 If System.IO.File.Exists(sAppPath) = False Then
