@@ -35,13 +35,13 @@ Public Class BaloonExTests
 
     <Fact>
     Public Sub OpenRestoresSettingsAndLocksHost()
-        Dim f = Open("MODE=1", "POLY=5", "SIZE=20", "TEXT=Q", "ChSymb=1", "LColor=2", "TColor=22")
+        Dim f = Open("MODE=1", "POLY=5", "SIZE=20", "TEXT=溶接", "ChSymb=1", "LColor=2", "TColor=22")
         Assert.True(f.InputMode1.Checked)
         Assert.False(f.BText.Enabled)
         Assert.True(f.cmdSetUp.Enabled)
         Assert.Equal("5", f.SetPoly.Text)
         Assert.Equal("20", f.BSize.Text)
-        Assert.Equal("Q", f.BText.Text)
+        Assert.Equal("溶接", f.BText.Text)
         Assert.True(f.chkSymbol.Checked)
         Assert.Equal(1, f.CmbLineColor.SelectedIndex)
         Assert.Equal(17, f.CmbMojiColor.SelectedIndex)
@@ -51,9 +51,9 @@ Public Class BaloonExTests
 
     <Fact>
     Public Sub PlaceDrawsPolygonLeaderAndNextNumber()
-        Dim f = Open("MODE=1", "POLY=4", "SIZE=20", "Array=1,3,1,2,0,A,1,1,No.,,", "ChSymb=1", "LColor=2", "TColor=17")
+        Dim f = Open("MODE=1", "POLY=4", "SIZE=20", "Array=1,3,1,2,0,A,1,1,No.,番", "ChSymb=1", "LColor=2", "TColor=17")
         Place(f, "0,0", "30,0")
-        Assert.Equal({"line 0 10 -10 0  c2", "line -10 0 0 -10  c2", "line 0 -10 10 0  c2", "line 10 0 0 10  c2", "line 10 0 30 0  c2", "text 0 0 No.03 c1", "block   c1"}, Ents())
+        Assert.Equal({"line 0 10 -10 0  c2", "line -10 0 0 -10  c2", "line 0 -10 10 0  c2", "line 10 0 0 10  c2", "line 10 0 30 0  c2", "text 0 0 No.03番 c1", "block   c1"}, Ents())
         Assert.Equal({1, 2, 3, 4, 5, 6}, Host.Entities(6).Members)
         Assert.Equal(0, Host.DefColor)
         Assert.True(f.Visible)
@@ -66,7 +66,7 @@ Public Class BaloonExTests
         Place(f, "0,0", "0,3")
         Assert.Equal({"line 0 10 -8.66 -5  c2", "line -8.66 -5 8.66 -5  c2", "line 8.66 -5 0 10  c2", "text 0 0 Q c1"}, Ents())
         f.Close()
-        Assert.Equal("1,4,1,2,0,A,1,1,No.,,", Key("Array"))
+        Assert.Equal("1,4,1,2,0,A,1,1,No.,番", Key("Array"))
     End Sub
 
     <Fact>

@@ -59,9 +59,9 @@ Public Class DatumTargetTests
 
     <Fact>
     Public Sub PlaceDrawsMarkerNumbersOnAndComesBack()
-        Dim f = Open("Opt1=1", "Opt2=1", "SIZE=10", "Bal2T=1,7,2,3,1,A,1,1,<,>", "Bal2U=0,1,1,0,0,X,2,0,,,", "ChSymb=1", "LColor=21", "TColor=9")
+        Dim f = Open("Opt1=1", "Opt2=1", "SIZE=10", "Bal2T=1,7,2,3,1,A,1,1,<,》", "Bal2U=0,1,1,0,0,X,2,0,,,", "ChSymb=1", "LColor=21", "TColor=9")
         Place(f, "0,0", "20,0")
-        Assert.Equal({"circle 20 0 5  c5", "line 15 0 25 0  c5", "line 15 0 0 0  c5", "text 20 2.5 <００７> c256", "text 20 -2.5 X c256", "block   c256"}, Ents())
+        Assert.Equal({"circle 20 0 5  c5", "line 15 0 25 0  c5", "line 15 0 0 0  c5", "text 20 2.5 <００７》 c256", "text 20 -2.5 X c256", "block   c256"}, Ents())
         Assert.Equal({1, 2, 3, 4, 5}, Host.Entities(5).Members)
         Assert.Equal(0, Host.DefColor)
         Assert.True(f.Visible)
@@ -71,9 +71,9 @@ Public Class DatumTargetTests
         f.Text2.Text = "B"
         f.chkSymbol.Checked = False
         Place(f, "20,50", "20,30")
-        Assert.Equal({"circle 20 30 5  c5", "line 15 30 25 30  c5", "line 20 35 20 50  c5", "text 20 32.5 <００９> c256", "text 20 27.5 B c256"}, Ents())
+        Assert.Equal({"circle 20 30 5  c5", "line 15 30 25 30  c5", "line 20 35 20 50  c5", "text 20 32.5 <００９》 c256", "text 20 27.5 B c256"}, Ents())
         f.Close()
-        Assert.Equal("1,11,2,3,1,A,1,1,<,>", Key("Bal2T"))
+        Assert.Equal("1,11,2,3,1,A,1,1,<,》", Key("Bal2T"))
         Assert.Equal("0,1,1,0,0,Z,2,0,,,", Key("Bal2U"))
     End Sub
 

@@ -484,9 +484,10 @@ Partial Public Class fmMain
         '
         ' チェックボタンの位置
         val = New String(" ", 255)
-        ' The return value is how many characters the call copied. Substring keeps only that part,
-        ' so padding and leftovers from an earlier, longer value in the reused buffer are dropped.
-        ' A missing key returns the default "1".
+        ' The return value is how many bytes the call copied, which is the character count only for
+        ' single-byte text. Substring keeps that part, so padding and leftovers from an earlier,
+        ' longer value in the reused buffer are dropped. Text that may hold double-byte characters
+        ' is cut at the terminating null instead. A missing key returns the default "1".
         length = GetPrivateProfileString("2BAL", "Opt1", "1", val, 255, GetAppFile("DrawEx.ini"))
         ' Only exactly "1" selects 連続値. Any other stored text selects 文字列. Checking a radio button
         ' raises CheckedChanged, which sets the enabled state of cmdSetUp1 and Text1.
@@ -505,10 +506,10 @@ Partial Public Class fmMain
         End If
         ' 文字1
         length = GetPrivateProfileString("2BAL", "TextU", "1", val, 255, GetAppFile("DrawEx.ini"))
-        Text1.Text = val.Substring(0, length)
+        Text1.Text = val.Substring(0, InStr(val, vbNullChar) - 1)
         ' 文字2
         length = GetPrivateProfileString("2BAL", "TextD", "1", val, 255, GetAppFile("DrawEx.ini"))
-        Text2.Text = val.Substring(0, length)
+        Text2.Text = val.Substring(0, InStr(val, vbNullChar) - 1)
         ' 文字サイズ
         length = GetPrivateProfileString("2BAL", "SIZE", "10", val, 255, GetAppFile("DrawEx.ini"))
         ' When the key is missing, the default "10" replaces the designer's "7". strMsize is taken
@@ -518,10 +519,10 @@ Partial Public Class fmMain
         length = GetPrivateProfileString("2BAL", "Bal2T", "1,1,1,0,0,A,1,0,,,", val, 255, GetAppFile("DrawEx.ini"))
         ' The comma list is kept as text and passed unchanged to fmSetup. The default is used when
         ' Bal2T is missing.
-        strArrayT = val.Substring(0, length)
+        strArrayT = val.Substring(0, InStr(val, vbNullChar) - 1)
         ' 連続値
         length = GetPrivateProfileString("2BAL", "Bal2U", "1,1,1,0,0,A,1,0,,,", val, 255, GetAppFile("DrawEx.ini"))
-        strArrayU = val.Substring(0, length)
+        strArrayU = val.Substring(0, InStr(val, vbNullChar) - 1)
         ' ブロック
         length = GetPrivateProfileString("2BAL", "ChSymb", "0", val, 255, GetAppFile("DrawEx.ini"))
         ' ChSymb is written as the CheckState number. Only "1" loads as checked, so a stored 2

@@ -339,10 +339,12 @@ Public Class fmMain
     Private Sub fmMain_Load(eventSender As System.Object, eventArgs As System.EventArgs) Handles MyBase.Load
         Me.StartPosition = FormStartPosition.CenterScreen
         Dim cRet As Integer
-        ' GetPrivateProfileString fills a preallocated buffer and returns the number of characters
+        ' GetPrivateProfileString fills a preallocated buffer and returns the number of bytes
         ' copied, not counting the terminating null. The same 255-space buffer is reused for every
         ' key, so each value is cut with Substring(0, cRet) to drop whatever an earlier, longer
-        ' value left behind. A value longer than 254 characters comes back truncated.
+        ' value left behind; text that may hold double-byte characters is cut at the null instead,
+        ' as the byte count is more than its characters. A value longer than 254 bytes comes back
+        ' truncated.
         Dim retStr As String = New String(" "c, 255)
         cRet = GetPrivateProfileString("Baloon", "MODE", "0", retStr, 255, GetAppFile("DrawEx.ini"))
         ' Only "1" selects the sequential-number mode; any other value, including a missing key,
@@ -362,7 +364,7 @@ Public Class fmMain
         BSize.Text = retStr.Substring(0, cRet)
 
         cRet = GetPrivateProfileString("Baloon", "TEXT", "4", retStr, 255, GetAppFile("DrawEx.ini"))
-        BText.Text = retStr.Substring(0, cRet)
+        BText.Text = retStr.Substring(0, InStr(retStr, vbNullChar) - 1)
         ' Msize holds the last accepted size, which BSize_Leave puts back when an entry is
         ' rejected. The value loaded from the file is taken as accepted without a range check.
         Msize = BSize.Text
@@ -370,7 +372,7 @@ Public Class fmMain
         ' The sequence settings are kept as one text value. This form never parses it: it is only
         ' handed to fmSetup and written back.
         cRet = GetPrivateProfileString("Baloon", "Array", "1,1,1,0,0,65,1,0,,,", retStr, 255, GetAppFile("DrawEx.ini"))
-        strArray = retStr.Substring(0, cRet)
+        strArray = retStr.Substring(0, InStr(retStr, vbNullChar) - 1)
         ' ChSymb defaults to "0", so without a saved value the checkbox starts unchecked even
         ' though the designer sets it checked. Only "1" checks it, so a saved "2" for the
         ' indeterminate state loads as unchecked.

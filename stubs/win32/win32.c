@@ -175,15 +175,13 @@ static int get_string(const char *app, const char *key, const char *def, char *b
     return n;
 }
 
-/* Returns the count of characters copied (as the caller's string counts them). */
+/* Returns the count of bytes copied, as the ANSI call does: a multibyte character counts more than one. */
 int GetPrivateProfileStringA(const char *app, const char *key, const char *def, char *buf, int size,
                              const char *file)
 {
-    int n = get_string(app, key, def, buf, size, file), chars = 0;
-    for (int i = 0; i < n; i++)
-        if (((unsigned char)buf[i] & 0xC0) != 0x80) chars += (unsigned char)buf[i] >= 0xF0 ? 2 : 1;
+    int n = get_string(app, key, def, buf, size, file);
     SETTLE(app, key, def, file);
-    return chars;
+    return n;
 }
 
 int GetPrivateProfileIntA(const char *app, const char *key, int def, const char *file)
