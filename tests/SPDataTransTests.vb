@@ -197,7 +197,7 @@ Public Class SPDataTransTests
     Private Const Base = "Software\Sybelix\Spirit\2016\"
 
     ''' <summary>A user's settings on one PC: style folder files, StylePath, MixEnviron (and,
-    ''' when asked, a Workspace subtree with a value of each kind the export knows).</summary>
+    ''' when asked, a Workspace subtree with a value of each kind the export knows, and three it keeps as text).</summary>
     Private Shared Function SeedOldPc(workspace As Boolean) As String
         Dim style = NewDir()
         File.WriteAllText(Path.Combine(style, "MDrafWin.Deu"), "defaults")
@@ -216,6 +216,9 @@ Public Class SPDataTransTests
             Using k = Registry.CurrentUser.CreateSubKey(Base & "MDrafSpr\Workspace\toolbar1")
                 k.SetValue("Name", "作図")
                 k.SetValue("Count", 3)
+                k.SetValue("Home", "%HOME%", RegistryValueKind.ExpandString)
+                k.SetValue("Stamp", 5L, RegistryValueKind.QWord)
+                k.SetValue("Lines", {"a", "b"}, RegistryValueKind.MultiString)
                 k.SetValue("Layout", New Byte() {1, 2, 255})
             End Using
         End If
@@ -277,6 +280,9 @@ Public Class SPDataTransTests
             Assert.Equal("作図", k.GetValue("Name"))
             Assert.Equal(3, k.GetValue("Count"))
             Assert.Equal(New Byte() {1, 2, 255}, k.GetValue("Layout"))
+            Assert.Equal(Environment.GetEnvironmentVariable("HOME"), k.GetValue("Home"))
+            Assert.Equal("5", k.GetValue("Stamp"))
+            Assert.Equal("a" & vbNullChar & "b", k.GetValue("Lines"))
         End Using
         Assert.False(File.Exists(Path.Combine(style, gRegistoryBkupName)))
     End Sub

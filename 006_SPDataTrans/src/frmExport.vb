@@ -171,6 +171,18 @@ Public Class frmExport
                     fs.Write(t_bytes, 0, t_bytes.Length)
 
                     v_bytes = CType(vKey.GetValue(arrVname), Byte())
+
+                Else
+                    ' Any other kind (ExpandString expanded, QWord as its number, MultiString with
+                    ' its lines joined by nulls) is kept as text under the String tag, so the
+                    ' reader stays in step.
+                    t_bytes = BitConverter.GetBytes(0)
+                    fs.Write(t_bytes, 0, t_bytes.Length)
+                    If vKey.GetValueKind(arrVname) = RegistryValueKind.MultiString Then
+                        v_bytes = System.Text.Encoding.Unicode.GetBytes(Join(vKey.GetValue(arrVname), vbNullChar))
+                    Else
+                        v_bytes = System.Text.Encoding.Unicode.GetBytes(CStr(vKey.GetValue(arrVname)))
+                    End If
                 End If
 
                 ' Every value's data carries its own byte-length prefix, so a DWord is written as
